@@ -1,0 +1,2 @@
+Namespace OleDb
+End Namespace

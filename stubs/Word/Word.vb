@@ -1,0 +1,2 @@
+Namespace Microsoft.Office.Interop.Word
+End Namespace
