@@ -25,7 +25,7 @@ Public Class FrmExamGradeExport
         If Len(mBatchCode) < 6 Then mBatchCode = "ExamLN_"
         ' Keeps the last 8 characters, so with the fallback code and index 1, "FennoNorLN_1"
         ' becomes "ExamLN_1".
-        miniDbExamMmdb = Right("MOCC" + mBatchCode + dbFileName.MoccOfficialExamIndex.ToString, 8)
+        miniDbExamMmdb = Microsoft.VisualBasic.Right("MOCC" + mBatchCode + dbFileName.MoccOfficialExamIndex.ToString, 8)
         Dim exportOk As Boolean = True
         If cbDrive.SelectedIndex = -1 Then
             msg = "找不到隨身碟或指定路徑, 或未選項 !!"

@@ -408,7 +408,7 @@ Public Class FrmExamPersonInput
             tbForeignName.Text = myDataTable.Rows(0).Item(1).ToString
             cbYYYY.Text = Year(CType(myDataTable.Rows(0).Item(2), Date))
             cbMM.Text = Month(CType(myDataTable.Rows(0).Item(2), Date))
-            cbDD.Text = Day(CType(myDataTable.Rows(0).Item(2), Date))
+            cbDD.Text = Microsoft.VisualBasic.Day(CType(myDataTable.Rows(0).Item(2), Date))
             mtbIdentityCode.Text = myDataTable.Rows(0).Item(3).ToString
             ' Any nonzero MaleFlag, such as the -1 written on save, loads as male.
             myMaleFlag = CType(myDataTable.Rows(0).Item(4), Integer)

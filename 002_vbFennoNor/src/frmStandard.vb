@@ -3,7 +3,7 @@ Public Class frmStandard
     ''' Course ID 2 selects the Word folder and 3 the Excel folder; 1 adds none. This runs when the
     ''' form is built.
     ''' </summary>
-    Dim myfilePath As String = dbFileName.galrilixFilePath & "ExamMaterial\" & Choose(dbFileName.galrilixCourseID, "", "MaterialWord2003\", "MaterialExcel2003\")
+    Dim myfilePath As String = dbFileName.moccFilePath & "ExamMaterial\" & Choose(dbFileName.moccCourseID, "", "MaterialWord2003\", "MaterialExcel2003\")
     Public myFileName As String
     Public myexamAnsID As Long
     Dim mytb As DataTable
@@ -19,7 +19,7 @@ Public Class frmStandard
 
     End Sub
     Private Sub LoadImageData()
-        Dim clssql As New wellaLin.clssqlAccess(dbFileName.galrilixDbExamCourse, dbFileName.galrilixMdbPassWord)
+        Dim clssql As New wellaLin.clssqlAccess(dbFileName.moccDbExamCourse, dbFileName.moccMdbPassWord)
         Dim sqlStr As String = ""
         sqlStr = "Select imageName From [tbOfficeExamImage] where examAnsID=" & myexamAnsID
         sqlStr += " order by imageIndex"
