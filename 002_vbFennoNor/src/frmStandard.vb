@@ -37,7 +37,7 @@ Public Class frmStandard
         On Error GoTo L0
         If ImageIndex >= 0 And ImageIndex < mytb.Rows.Count Then
             imagename = mytb.Rows(ImageIndex).Item(0).ToString
-            PictureBox1.Image = Image.FromFile(myfilePath & "img\" & imagename & ".jpg")
+            PictureBox1.Image = Image.FromFile(Replace(myfilePath & "img\" & imagename & ".jpg", "\", IO.Path.DirectorySeparatorChar))
             lbPicname.Text = imagename & ".jpg"
             lbPicname.Visible = False
             ' The total comes first, then the position: the third of five images shows 5之3.
