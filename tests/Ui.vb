@@ -79,6 +79,7 @@ Friend Module Ui
         Return OnForm(Of frmExamWelcome)(Sub(w)
                                              CType(w.Controls.Find(mode, True)(0), RadioButton).Checked = True
                                              w.cbCourse.SelectedIndex = courseIndex
+                                             w.tbBatchExamCode.Text = "Room123"
                                              w.btnSave.PerformClick()
                                          End Sub)
     End Function
