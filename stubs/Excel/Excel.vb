@@ -101,7 +101,7 @@ Namespace Microsoft.Office.Interop.Excel
         Private ReadOnly books As List(Of Workbook)
         Private ReadOnly doc As XDocument
         Private path As String
-        Private ReadOnly isReadOnly As Boolean
+        Private isReadOnly As Boolean
 
         Friend Sub New(ByVal app As Application, ByVal books As List(Of Workbook), ByVal doc As XDocument,
                        ByVal path As String, ByVal isReadOnly As Boolean)
@@ -152,6 +152,7 @@ Namespace Microsoft.Office.Interop.Excel
             End If
             doc.Save(LocalPath(Filename.ToString))
             path = Filename.ToString
+            isReadOnly = False
         End Sub
 
         Public Sub Close(Optional ByVal SaveChanges As Object = Nothing)

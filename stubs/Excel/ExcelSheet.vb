@@ -30,7 +30,7 @@ Namespace Microsoft.Office.Interop.Excel
                 i += 1
             Loop
             Dim row As Integer = If(i < s.Length, Integer.Parse(s.Substring(i)), 0)
-            If i = 0 AndAlso row = 0 Then Throw New ArgumentException("Bad address: " & s)
+            If (i < s.Length AndAlso row < 1) OrElse (i = 0 AndAlso row = 0) Then Throw New ArgumentException("Bad address: " & s)
             If col = 0 Then col = If(first, 1, MaxCol)
             If row = 0 Then row = If(first, 1, MaxRow)
             Return New Area(row, col, row, col)
