@@ -231,6 +231,333 @@ ErrorHandler:
         Return ""
 
     End Function
+    Public Function getShapesName(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).Name
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function GetShapesType(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        ' The MsoShapeType name, such as msoPicture or msoTextBox.
+        Return oDocument.Shapes.Item(p).Type.ToString
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesAutoShapeType(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).AutoShapeType.ToString
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesWidth(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        ' Points to centimetres, as for the page and paragraph getters: 85.05 pt gives "3.00cm".
+        Return Format(oDocument.Shapes.Item(p).Width / 28.35, "0.00") & "cm"
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesHeight(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return Format(oDocument.Shapes.Item(p).Height / 28.35, "0.00") & "cm"
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesLeft(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return Format(oDocument.Shapes.Item(p).Left / 28.35, "0.00") & "cm"
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTop(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return Format(oDocument.Shapes.Item(p).Top / 28.35, "0.00") & "cm"
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesRelativeHorizontalPosition(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).RelativeHorizontalPosition.ToString
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesRelativeVerticalPosition(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).RelativeVerticalPosition.ToString
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesWrapFormatType(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return NameWrapFormatType(oDocument.Shapes.Item(p).WrapFormat.Type, 0)
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextFrameOrientation(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).TextFrame.Orientation.ToString
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextFrameTextRangeText(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).TextFrame.TextRange.Text
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextFrameTextRangeFontName(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).TextFrame.TextRange.Font.Name
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextFrameTextRangeFontBold(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return NameFontBold(oDocument.Shapes.Item(p).TextFrame.TextRange.Font.Bold)
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextFrameTextRangeFontColor(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return NameColor(oDocument.Shapes.Item(p).TextFrame.TextRange.Font.Color)
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextFrameTextRangeFontSize(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).TextFrame.TextRange.Font.Size.ToString & "pt"
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextFrameTextRangeAlignment(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return NameAlignment(oDocument.Shapes.Item(p).TextFrame.TextRange.ParagraphFormat.Alignment)
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextEffectText(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        ' Only WordArt has a TextEffect; any other shape lands in the handler.
+        Return oDocument.Shapes.Item(p).TextEffect.Text
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextEffectFontName(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).TextEffect.FontName
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextEffectFontsize(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).TextEffect.FontSize.ToString & "pt"
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextEffectFontbold(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return NameFontBold(oDocument.Shapes.Item(p).TextEffect.FontBold)
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesTextEffectPresetTextEffect(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        ' The MsoPresetTextEffect name, such as msoTextEffect3 or msoTextEffectMixed.
+        Return oDocument.Shapes.Item(p).TextEffect.PresetTextEffect.ToString
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesFillForeColor(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return NameColor(oDocument.Shapes.Item(p).Fill.ForeColor.RGB)
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesLineForeColor(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return NameColor(oDocument.Shapes.Item(p).Line.ForeColor.RGB)
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesLineBackColor(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return NameColor(oDocument.Shapes.Item(p).Line.BackColor.RGB)
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesLineDashStyle(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).Line.DashStyle.ToString
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesLineStyle(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return oDocument.Shapes.Item(p).Line.Style.ToString
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesLineWeight(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return Format(oDocument.Shapes.Item(p).Line.Weight, "#0.00") & "pt"
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesFormatColorType(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return NamePictureFormatColorType(oDocument.Shapes.Item(p).PictureFormat.ColorType)
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesFormatBrightness(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        ' Brightness runs from 0 to 1, so 0.5 gives "50%".
+        Return Format(oDocument.Shapes.Item(p).PictureFormat.Brightness, "0%")
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    Public Function getShapesFormatContrast(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Return Format(oDocument.Shapes.Item(p).PictureFormat.Contrast, "0%")
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    ''' <summary>
+    ''' Left placement of shape p: an aligned shape stores a WdShapePosition in Left, which is named;
+    ''' otherwise the distance in centimetres.
+    ''' </summary>
+    Public Function getShapesLeftAllocate(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+        If p > oDocument.Shapes.Count Then Return ""
+        Dim myLeft As Single = oDocument.Shapes.Item(p).Left
+        Select Case myLeft
+            Case WdShapePosition.wdShapeLeft
+                Return "靠左"
+            Case WdShapePosition.wdShapeCenter
+                Return "置中"
+            Case WdShapePosition.wdShapeRight
+                Return "靠右"
+            Case WdShapePosition.wdShapeInside
+                Return "內側"
+            Case WdShapePosition.wdShapeOutside
+                Return "外側"
+        End Select
+        Return Format(myLeft / 28.35, "0.00") & "cm"
+
+ErrorHandler:
+        Return ""
+
+    End Function
+    ''' <summary>
+    ''' Index of the shape named ShapesName (or ShapesName2, the name in another language), 0 when
+    ''' neither is found, so each document can look up its own copy of a shape.
+    ''' </summary>
+    Public Function GetShapesPictureIndex_ShapesName(ByVal ShapesName As String, ByVal ShapesName2 As String) As Integer
+        On Error GoTo ErrorHandler
+        Dim i As Integer
+        For i = 1 To oDocument.Shapes.Count
+            If oDocument.Shapes.Item(i).Name = ShapesName Then Return i
+            If Len(ShapesName2) > 0 And oDocument.Shapes.Item(i).Name = ShapesName2 Then Return i
+        Next
+        Return 0
+
+ErrorHandler:
+        Return 0
+
+    End Function
 
 
     Public Function NamePictureFormatColorType(ByVal colorType As Long) As String

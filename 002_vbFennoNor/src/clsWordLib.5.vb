@@ -437,6 +437,75 @@ ErrorHandler:
     End Function
     '-------------------------------------------------------------------------
     '名稱:  getParagraphFormatTabStopsPosition()
+    '輸入:　p 段落
+    '輸出:
+    '說明:　
+    '傳回:　段落全部定位點位置 單位公分
+    '-------------------------------------------------------------------------
+    Public Function getParagraphFormatTabStopsPosition(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+
+        Dim tmpTabStop As oWord.TabStop
+        Dim tmpTabStopsPosition As String = ""   ' 字串資料, 空白
+        oRange = oDocument.Range(oDocument.Paragraphs(p).Range.Start, oDocument.Paragraphs(p).Range.End)
+        oRange.Select()
+        ' Every tab stop of the paragraph, in position order, joined with no separator.
+        For Each tmpTabStop In oRange.ParagraphFormat.TabStops
+            tmpTabStopsPosition &= Format(tmpTabStop.Position / 28.35, "#0.00").ToString() & "cm"
+        Next
+        Return tmpTabStopsPosition
+        Exit Function
+ErrorHandler:
+        Return ""   ' 字串資料, 空白
+    End Function
+    '-------------------------------------------------------------------------
+    '名稱:  getParagraphFormatTabStopsAlignment()
+    '輸入:　p 段落
+    '輸出:
+    '說明:　
+    '傳回:　段落全部定位點類型
+    '-------------------------------------------------------------------------
+    Public Function getParagraphFormatTabStopsAlignment(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+
+        Dim tmpTabStop As oWord.TabStop
+        Dim tmpTabStopsAlignment As String = ""   ' 字串資料, 空白
+        oRange = oDocument.Range(oDocument.Paragraphs(p).Range.Start, oDocument.Paragraphs(p).Range.End)
+        oRange.Select()
+        ' Every tab stop of the paragraph, in position order, joined with no separator.
+        For Each tmpTabStop In oRange.ParagraphFormat.TabStops
+            tmpTabStopsAlignment &= NameAlignTab(CInt(tmpTabStop.Alignment))
+        Next
+        Return tmpTabStopsAlignment
+        Exit Function
+ErrorHandler:
+        Return ""   ' 字串資料, 空白
+    End Function
+    '-------------------------------------------------------------------------
+    '名稱:  getParagraphFormatTabStopsLeader()
+    '輸入:　p 段落
+    '輸出:
+    '說明:　
+    '傳回:　段落全部定位點 填補符號
+    '-------------------------------------------------------------------------
+    Public Function getParagraphFormatTabStopsLeader(ByVal p As Integer) As String
+        On Error GoTo ErrorHandler
+
+        Dim tmpTabStop As oWord.TabStop
+        Dim tmpTabStopsLeader As String = ""   ' 字串資料, 空白
+        oRange = oDocument.Range(oDocument.Paragraphs(p).Range.Start, oDocument.Paragraphs(p).Range.End)
+        oRange.Select()
+        ' Every tab stop of the paragraph, in position order, joined with no separator.
+        For Each tmpTabStop In oRange.ParagraphFormat.TabStops
+            tmpTabStopsLeader &= NameTabLeader(CInt(tmpTabStop.Leader))
+        Next
+        Return tmpTabStopsLeader
+        Exit Function
+ErrorHandler:
+        Return ""   ' 字串資料, 空白
+    End Function
+    '-------------------------------------------------------------------------
+    '名稱:  getParagraphFormatTabStopsPosition()
     '輸入:　p 段落, p2 段落-2
     '輸出:
     '說明:　

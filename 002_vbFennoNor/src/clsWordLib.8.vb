@@ -4,7 +4,6 @@ Imports System.Runtime.InteropServices.Marshal
 Imports System.Drawing.Color
 Imports Microsoft.Office.Interop
 Imports Microsoft.Office.Interop.Word
-Imports Microsoft.Office.Core.MsoTriState
 
 Partial Public Class clsWordLib
 
