@@ -1,0 +1,166 @@
+Imports System.Xml.Linq
+Imports vbFennoNor
+Imports vbFennoNor.modExamType
+
+''' <summary>
+''' Grading of Word items: Judge_WordArticle reads a candidate's file and the standard answer through
+''' clsWordLib on the Word stand-in. tests/data/word/std.doc is the standard answer and cand.doc a
+''' candidate's file that differs from it in some items; other variants are made from std.doc here.
+''' </summary>
+Public Class WordTests
+    Private Shared ReadOnly DataDir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "word")
+
+    Private Shared Function Open(ByVal fileName As String) As clsWordLib
+        Dim cw As New clsWordLib(False)
+        cw.OpenFile(If(Path.IsPathRooted(fileName), fileName, Path.Combine(DataDir, fileName)))
+        Return cw
+    End Function
+
+    ''' <summary>A copy of std.doc changed by edit, in a temporary file.</summary>
+    Private Shared Function Changed(ByVal edit As Action(Of XElement)) As String
+        Dim doc As XDocument = XDocument.Load(Path.Combine(DataDir, "std.doc"))
+        edit(doc.Root)
+        Dim p As String = Path.Combine(Path.GetTempPath(), "word-" & Guid.NewGuid().ToString("N") & ".doc")
+        doc.Save(p)
+        Return p
+    End Function
+
+    Private Shared Function Item(ByVal partStart As Integer, ByVal partEnd As Integer, Optional ByVal row1 As Integer = 0, Optional ByVal col1 As Integer = 0,
+                                 Optional ByVal row2 As Integer = 0, Optional ByVal col2 As Integer = 0,
+                                 Optional ByVal findText As String = "", Optional ByVal findText2 As String = "") As ownWordGrade
+        Dim wg As New ownWordGrade()
+        wg.PartStart = partStart : wg.PartEnd = partEnd
+        wg.row1 = row1 : wg.col1 = col1 : wg.row2 = row2 : wg.col2 = col2
+        wg.findText = findText : wg.findText2 = findText2
+        Return wg
+    End Function
+
+    Private Shared Function Shape(ByVal name As String) As ownWordGrade
+        Return Item(0, 0, findText:=name)
+    End Function
+
+    <Fact>
+    Public Sub GradesACandidateFileAgainstTheStandardAnswer()
+        Dim cw As clsWordLib = Open("cand.doc")
+        Dim cw2 As clsWordLib = Open("std.doc")
+        ' articleID, item, shape looked up by name, expected AnsFlag, expected Anstest, expected Anstest2
+        Dim cases As Object()() = {
+            New Object() {1, Item(0, 0), False, True, "A4", "A4"},
+            New Object() {2, Item(0, 0), False, False, "上邊界:352733.70cm下邊界:2.54cm", "上邊界:2.54cm下邊界:2.54cm"},
+            New Object() {3, Item(0, 0), False, True, "左邊界:3.17cm右邊界:3.17cm", "左邊界:3.17cm右邊界:3.17cm"},
+            New Object() {7, Item(0, 0), False, True, "直式", "直式"},
+            New Object() {9, Item(2, 2), False, True, "縮排0.85cm", "縮排0.85cm"},
+            New Object() {10, Item(2, 2), False, True, "左縮1.00cm", "左縮1.00cm"},
+            New Object() {14, Item(2, 2), False, True, "固定行高20pt", "固定行高20pt"},
+            New Object() {16, Item(1, 1), False, False, "靠左", "置中"},
+            New Object() {17, Item(1, 1), False, True, "加粗", "加粗"},
+            New Object() {18, Item(1, 1), False, False, "16", "18"},
+            New Object() {20, Item(1, 1), False, True, "紅色", "紅色"},
+            New Object() {24, Item(1, 1), False, True, "標楷體", "標楷體"},
+            New Object() {25, Item(3, 3), False, True, "Arial", "Arial"},
+            New Object() {131, Item(2, 2), False, True, "25%", "25%"},
+            New Object() {133, Item(2, 2), False, True, "黃色", "黃色"},
+            New Object() {146, Item(3, 0), False, True, "閃光文字", "閃光文字"},
+            New Object() {111, Item(2, 0), False, True, "繞邊2", "繞邊2"},
+            New Object() {123, Item(2, 2), False, True, "2.50cm", "2.50cm"},
+            New Object() {141, Item(3, 3), False, True, "點1", "點1"},
+            New Object() {269, Item(2, 0, findText2:="Office"), False, True, "藍色", "藍色"},
+            New Object() {271, Item(2, 0, findText2:="Office"), False, True, "藍色斜體", "藍色斜體"},
+            New Object() {291, Item(2, 2, findText:="舊字", findText2:="練習"), False, True, "1筆", "1筆"},
+            New Object() {37, Item(1, 0), False, False, "1欄均寬等距", "2欄均寬等距"},
+            New Object() {40, Item(1, 0), False, True, "0.75cm", "0.75cm"},
+            New Object() {152, Item(0, 0), False, True, "20pt", "20pt"},
+            New Object() {266, Item(2, 0), False, True, "接續本頁", "接續本頁"},
+            New Object() {142, Item(0, 0), False, False, "電腦應用", "電腦軟體應用"},
+            New Object() {143, Item(0, 0), False, True, "標楷體10", "標楷體10"},
+            New Object() {281, Item(0, 0), False, True, "2", "2"},
+            New Object() {318, Item(2, 0), False, True, "第二頁從這裡開始。", "第二頁從這裡開始。"},
+            New Object() {69, Item(1, 0), False, True, "表單：2列2欄", "表單：2列2欄"},
+            New Object() {70, Item(1, 0), False, True, "置中置中", "置中置中"},
+            New Object() {81, Item(1, 0, 2, 1), False, False, "李小華", "王小明"},
+            New Object() {86, Item(1, 0, 1, 1, 1, 2), False, True, "黃色", "黃色"},
+            New Object() {92, Item(1, 0, 0, 1, 0, 2), False, True, "第1欄3.00cm第2欄4.00cm", "第1欄3.00cm第2欄4.00cm"},
+            New Object() {257, Item(1, 0), False, True, "單線0.5pt紅色", "單線0.5pt紅色"},
+            New Object() {101, Item(0, 0), False, True, "2wdFormLetters", "2wdFormLetters"},
+            New Object() {33, Shape("Picture 2"), True, True, "msoPicture", "msoPicture"},
+            New Object() {44, Shape("Text Box 1"), True, False, "圖比例不符", "5.00cm2.00cm"},
+            New Object() {45, Shape("Picture 2"), True, False, "黑白", "灰階"},
+            New Object() {46, Shape("Picture 2"), True, True, "上及下", "上及下"},
+            New Object() {50, Shape("Text Box 1"), True, True, "Box text" & vbCr, "Box text" & vbCr},
+            New Object() {57, Shape("WordArt 3"), True, False, "標楷體", "華康少女文字W5"},
+            New Object() {60, Shape("Text Box 1"), True, True, "黃色", "黃色"},
+            New Object() {63, Shape("Text Box 1"), True, True, "msoLineDash", "msoLineDash"},
+            New Object() {276, Shape("Picture 2"), True, True, "置中", "置中"}}
+        For Each c As Object() In cases
+            Dim ans As ownWordAns = modExamFun.Judge_WordArticle(CInt(c(0)), cw, cw2, CType(c(1), ownWordGrade), CBool(c(2)))
+            Assert.True(CStr(c(4)) = ans.Anstest AndAlso CStr(c(5)) = ans.Anstest2 AndAlso CBool(c(3)) = ans.AnsFlag,
+                        "articleID " & c(0) & ": " & ans.AnsFlag & " [" & ans.Anstest & "] [" & ans.Anstest2 & "]")
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub RangesOverDifferingParagraphsGiveWdUndefined()
+        Dim cw As clsWordLib = Open("std.doc")
+        Assert.Equal(18.0F, cw.getParagraphsFontSize(1, 1))
+        Assert.Equal(9999999.0F, cw.getParagraphsFontSize(1, 2))
+        Assert.Equal("", cw.getParagraphsFontNameAscii(2, 3))
+        Assert.Equal("置中", cw.getParagraphsAlignment(1, 1))
+        Assert.Equal("排列不一致", cw.getParagraphsAlignment(1, 2))
+        ' A texture that differs within the paragraph: 9999999 / 1000 formatted as a percentage.
+        Assert.Equal("1000000%", cw.getParagraphsFontShadingTexture(2, 2))
+        Assert.Equal("左縮352733.65cm", cw.getParagraphFormatLeftIndent(1, 2))
+    End Sub
+
+    <Fact>
+    Public Sub ToleranceChecksAcceptNearValuesOnly()
+        Dim cw2 As clsWordLib = Open("std.doc")
+        ' A shape 0.9% wider than the answer passes the 2% rule; cand.doc's 5.8% fails it (see above).
+        Dim near As clsWordLib = Open(Changed(Sub(r) r.Elements("Shape").First().SetAttributeValue("Width", "143")))
+        Assert.True(modExamFun.Judge_WordArticle(48, near, cw2, Shape("Text Box 1"), True).AnsFlag)
+        ' Positions pass when one axis is within 3 cm.
+        Dim moved As clsWordLib = Open(Changed(Sub(r) r.Elements("Shape").First().SetAttributeValue("Left", "113.4")))
+        Assert.True(modExamFun.Judge_WordArticle(47, moved, cw2, Shape("Text Box 1"), True).AnsFlag)
+        Dim far As clsWordLib = Open(Changed(Sub(r)
+                                                 r.Elements("Shape").First().SetAttributeValue("Left", "283.5")
+                                                 r.Elements("Shape").First().SetAttributeValue("Top", "255")
+                                             End Sub))
+        Assert.False(modExamFun.Judge_WordArticle(47, far, cw2, Shape("Text Box 1"), True).AnsFlag)
+        ' Text column widths within 5%: a right margin 5 pt wider narrows each column by 2.5 pt (1.3%).
+        Dim cols As clsWordLib = Open(Changed(Sub(r) r.Element("Section").Element("PageSetup").SetAttributeValue("RightMargin", "95")))
+        Dim ans As ownWordAns = modExamFun.Judge_WordArticle(39, cols, cw2, Item(1, 0), False)
+        Assert.True(ans.AnsFlag)
+        Assert.Equal("6.95cm", ans.Anstest)
+        ' A merge field that differs only by its MERGEFORMAT switch after NEXT.
+        Dim nextStd As clsWordLib = Open(Changed(Sub(r) r.Elements("Field").First().SetAttributeValue("Code", "NEXT")))
+        Dim nextCand As clsWordLib = Open(Changed(Sub(r) r.Elements("Field").First().SetAttributeValue("Code", "NEXT  \* MERGEFORMAT")))
+        Assert.True(modExamFun.Judge_WordArticle(280, nextCand, nextStd, Item(1, 1), False).AnsFlag)
+    End Sub
+
+    <Fact>
+    Public Sub NamesOfWordValues()
+        Dim cw As New clsWordLib(False)
+        Assert.Equal("排列不一致", cw.NameAlignment(9999999))
+        Assert.Equal("分散", cw.NameAlignment(4))
+        Assert.Equal(" 2線", cw.NameUnderLine(2))
+        Assert.Equal("-", cw.NameUnderLine(9999999))
+        Assert.Equal("黑色", cw.NameColor(-16777216))
+        Assert.Equal("", cw.NameWdColor(-16777216))
+        Assert.Equal("自訂", cw.NameColorIndex(-1))
+        Assert.Equal("固定行高", cw.NameLineSpacingRule(4))
+        Assert.Equal("上及下", cw.NameWrapFormatType(5, 0))
+        Assert.Equal("灰階", cw.NamePictureFormatColorType(2))
+    End Sub
+
+    <Fact>
+    Public Sub SavedDocumentReadsBackAndOldTextIsReported()
+        Dim cw As clsWordLib = Open("cand.doc")
+        Dim saved As String = Path.Combine(Path.GetTempPath(), "word-" & Guid.NewGuid().ToString("N") & ".doc")
+        cw.SaveAs(saved)
+        cw.CloseCurrentDocument()
+        Dim again As clsWordLib = Open(saved)
+        Assert.Equal("李小華", again.getTableCellText(1, 2, 1))
+        Assert.Equal(Open("cand.doc").getParagraphsText(1, 9), again.getParagraphsText(1, 9))
+        ' Text that should have been replaced still stands in paragraph 2.
+        Assert.Equal("段落內尚有『練習』,未取代成為『舊字』", again.GetParagraphsFindTextMuiltCount(2, 2, "練習", "舊字"))
+    End Sub
+End Class
