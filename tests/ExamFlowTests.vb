@@ -9,8 +9,7 @@ Public Class ExamFlowTests
         Dim all As New List(Of Func(Of Boolean)) From {Welcome(mode, course), Person("陳考生", "B123456780"), Answer("Yes")}
         all.AddRange(steps)
         Run(Sub()
-                Dim f As New frmExamChoice
-                f.ShowDialog()
+                Application.Run(New frmExamChoice)
             End Sub, all.ToArray())
     End Sub
 

@@ -5,8 +5,7 @@
 Public Class StartTests
     Private Function Main() As Action
         Return Sub()
-                   Dim f As New frmExamChoice
-                   f.ShowDialog()
+                   Application.Run(New frmExamChoice)
                End Sub
     End Function
 
@@ -62,14 +61,15 @@ Public Class StartTests
                                               Assert.Equal("李美", p.tbPersonName.Text)
                                               p.tbPersonName.Text = "李美華"
                                               p.btnSave.PerformClick()
-                                          End Sub), Answer("Yes"),
+                                          End Sub), Answer("Yes"), Answer("Yes"),
             OnForm(Of frmExamChoice)(Sub(m) m.Close()))
         Assert.Contains("名字空欄", Messages(0))
         Assert.Contains("性別未選項", Messages(0))
         Assert.Contains("身分證空欄", Messages(0))
         Assert.Contains("身分證驗證錯誤", Messages(1))
         Assert.DoesNotContain("性別與身分證號碼不符", Messages(1))
-        Assert.Contains("修正", Messages(3))
+        Assert.Contains("座位空欄", Messages(3))
+        Assert.Contains("您確定要修正", Messages(4))
         Assert.Equal(newID, fennoNorPersonID)
         Assert.Equal("李美華", Scalar(moccDbExamClient, "Select personName From [tbExamPerson] Where personID=" & newID))
         Assert.Equal("1", Scalar(moccDbExamClient, "Select Count(*) From [tbExamPerson] Where personID>1"))
@@ -81,7 +81,7 @@ Public Class StartTests
         Dim main As frmExamChoice = Nothing
         Run(Sub()
                 main = New frmExamChoice
-                main.ShowDialog()
+                Application.Run(main)
             End Sub,
             Welcome("rbExercise", 0),
             OnForm(Of FrmExamPersonInput)(Sub(p) p.Close()),

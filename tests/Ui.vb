@@ -12,10 +12,11 @@ Friend Module Ui
 
     Friend Sub Run(ByVal start As Action, ByVal ParamArray steps() As Func(Of Boolean))
         Dim i As Integer = 0
-        Dim deadline As Date = Now.AddSeconds(90)
+        Dim deadline As Date = Now.AddSeconds(40)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                If i < steps.Length AndAlso steps(i)() Then i += 1
+                               If Environment.GetEnvironmentVariable("UI_TRACE") = "1" Then Console.WriteLine(i & ": " & String.Join(",", OpenForms().Select(Function(f) f.GetType().Name & f.Enabled)))
                                If Now > deadline Then
                                    For Each f In OpenForms() : f.Close() : Next
                                End If
@@ -36,10 +37,23 @@ Friend Module Ui
 
     ''' <summary>The step acts on the form of type T once it is the topmost window shown.</summary>
     Friend Function OnForm(Of T As Form)(ByVal act As Action(Of T)) As Func(Of Boolean)
+        Dim seen As Form = Nothing
         Return Function()
                    Dim f = OpenForms().LastOrDefault()
                    If Not TypeOf f Is T Then Return False
-                   f.BeginInvoke(New MethodInvoker(Sub() act(CType(f, T))))
+                   ' A form shown on the tick before, so that a dialog closing under it has left its loop.
+                   If f IsNot seen Then
+                       seen = f
+                       Return False
+                   End If
+                   f.BeginInvoke(New MethodInvoker(Sub()
+                                                       Try
+                                                           act(CType(f, T))
+                                                       Catch ex As Exception
+                                                           Messages.Add(ex.ToString)
+                                                           Console.WriteLine(ex.ToString)
+                                                       End Try
+                                                   End Sub))
                    Return True
                End Function
     End Function
@@ -57,7 +71,12 @@ Friend Module Ui
 
     ''' <summary>Puts the databases and the program's state back as the build made them.</summary>
     Friend Sub Fresh()
-        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory & "ExamMaterial/MaterialBase/"
+        ' The test runner's application base has no trailing separator, which the program's paths expect.
+        moccFilePath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
+        moccDbExamCourse = moccFilePath & "ExamMaterial\MaterialBase\dbExamCourse.mdb"
+        moccDbExamClient = moccFilePath & "ExamMaterial\MaterialBase\dbfennoNorClient.mdb"
+        moccFilePathTestResult = moccFilePath & "TestResult\"
+        Dim dir As String = moccFilePath & "ExamMaterial/MaterialBase/"
         For Each db In {"dbfennoNorClient", "dbExamCourse"}
             If Not File.Exists(dir & db & ".pristine") Then File.Copy(dir & db & ".mdb", dir & db & ".pristine")
             File.Copy(dir & db & ".pristine", dir & db & ".mdb", True)

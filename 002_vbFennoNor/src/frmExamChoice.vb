@@ -16,8 +16,9 @@ Public Class frmExamChoice
     Friend cw As clsWordLib
     Friend cx As clsExcelLib
 
-    Private Sub frmExamChoice_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Without a saved candidate the program ends.
+    Private Sub frmExamChoice_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
+        ' The candidate window opens over the shown main form. Without a saved candidate the
+        ' program ends.
         If Not PersonInput() Then
             Me.Close()
             Return
@@ -32,7 +33,10 @@ Public Class frmExamChoice
     Private Function PersonInput() As Boolean
         Dim frm As New FrmExamPersonInput
         frm.myPersonID = fennoNorPersonID
+        frm.myIdentityCode = ""
         frm.ShowDialog()
+        ' The candidate window ends by hiding, after which Mono leaves this form disabled.
+        Me.Enabled = True
         If frm.myPersonID <= 0 Then Return False
         fennoNorPersonID = frm.myPersonID
         If frm.myExamPeriod > 0 Then myExamPeriod = frm.myExamPeriod
