@@ -8,6 +8,7 @@ Public Class DbTests
     Private ReadOnly db As clssqlAccess
 
     Public Sub New()
+        Fresh()
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ExamMaterial", "MaterialBase", "dbfennoNorClient.mdb"), dbFile)
         db = New clssqlAccess(dbFile.Replace("/", "\"), "YOUR_MDB_PASSWORD")
     End Sub
@@ -109,10 +110,10 @@ Public Class DbTests
 
     <Fact>
     Public Sub ScalarsAndStatementsAndTheirErrorPaths()
-        db.CommandExecute("Insert Into [tbExamFiles] (examAnsID, courseID, TestFlag) Values(201, 2, True)")
-        Assert.Equal(-1.0F, db.CommandExecuteScalarLong("Select TestFlag+0 From [tbExamFiles]"))
+        db.CommandExecute("Insert Into [tbExamFiles] (examAnsID, courseID, TestFlag) Values(999, 2, True)")
+        Assert.Equal(-1.0F, db.CommandExecuteScalarLong("Select TestFlag+0 From [tbExamFiles] Where examAnsID=999"))
         db.CommandExecute("Update [tbExamFiles] Set TestFlag=0")
-        Assert.Equal(1.0F, db.CommandExecuteScalarLong("Select count(*) From [tbExamFiles] where TestFlag=False"))
+        Assert.Equal(0.0F, db.CommandExecuteScalarLong("Select count(*) From [tbExamFiles] where TestFlag=True"))
 
         Assert.Equal("Word", db.CommandExecuteScalarString("Select courseName From [tbOfficeCourse] where courseName='Word' and courseID=2"))
         Assert.Equal(0.0F, db.CommandExecuteScalarLong("Select personID From [tbExamPerson] Where IdentityCode='nobody'"))

@@ -133,7 +133,7 @@ Public Class ExamFlowTests
     <InlineData("rbConnect", "fennoNorCopy/ExamLN_1")>
     <InlineData("rbAlone", "fennoNorBatch/Room1232")>
     Public Sub GradesAreExportedToADrive(ByVal mode As String, ByVal target As String)
-        Dim drive As String = Path.Combine(Path.GetTempPath(), "fennoNorDrive")
+        Dim drive As String = Path.Combine(Path.GetTempPath(), "fennoNorDrive" & Now.Ticks)
         Dim source As String = drive & "Data"
         Directory.CreateDirectory(drive)
         Directory.CreateDirectory(source)
@@ -144,9 +144,11 @@ Public Class ExamFlowTests
                     OnForm(Of FrmExamGradeExport)(Sub(x)
                                                       Assert.Equal(drive & "/", x.cbDrive.Text)
                                                       Mount(source, drive, False)
+                                                      Directory.Delete(drive)
                                                       x.btnConvert.PerformClick()
                                                   End Sub), Answer(),
                     OnForm(Of FrmExamGradeExport)(Sub(x)
+                                                      Directory.CreateDirectory(drive)
                                                       Mount(source, drive, True)
                                                       x.btnReLoad.PerformClick()
                                                       x.btnConvert.PerformClick()
@@ -155,9 +157,9 @@ Public Class ExamFlowTests
         Finally
             Mount(source, drive, False)
         End Try
-        Assert.Contains("找不到隨身碟", Messages(0))
-        Assert.Contains("陳考生", Messages(1))
-        Assert.True(File.Exists(source & "/" & target & My.Computer.Name & ".mdb"), Messages(1))
+        Assert.Contains("找不到隨身碟", Messages(1))
+        Assert.Contains("陳考生", Messages(2))
+        Assert.True(File.Exists(source & "/" & target & My.Computer.Name & ".mdb"), Messages(2))
     End Sub
 
     <Fact>
@@ -196,6 +198,6 @@ Public Class ExamFlowTests
         Assert.Contains("作答時間超過", prompt)
         Assert.True(fennoNortimeOutFlag)
         Assert.True(File.Exists(moccFilePathTestResult & moccAnsFileName))
-        Assert.Contains("評分完成", Messages(0))
+        Assert.Contains("評分完成", Messages(1))
     End Sub
 End Class

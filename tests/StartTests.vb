@@ -92,11 +92,12 @@ Public Class StartTests
 
     <Fact>
     Public Sub IdentityCodeChecksum()
-        Dim p As New FrmExamPersonInput
-        Assert.True(p.CheckIdentityCode("A123456789"))
-        Assert.False(p.CheckIdentityCode("A123456788"))
-        Assert.False(p.CheckIdentityCode("A323456789"))
-        Assert.False(p.CheckIdentityCode("1123456789"))
-        Assert.False(p.CheckIdentityCode("A12345678"))
+        Using p As New FrmExamPersonInput
+            Assert.True(p.CheckIdentityCode("A123456789"))
+            Assert.False(p.CheckIdentityCode("A123456788"))
+            Assert.False(p.CheckIdentityCode("A323456789"))
+            Assert.False(p.CheckIdentityCode("1123456789"))
+            Assert.False(p.CheckIdentityCode("A12345678"))
+        End Using
     End Sub
 End Class

@@ -9,6 +9,7 @@ Imports System.Reflection
 ''' </summary>
 Friend Module Ui
     Friend Messages As New List(Of String)
+    Private snapshot As Boolean
 
     Friend Sub Run(ByVal start As Action, ByVal ParamArray steps() As Func(Of Boolean))
         Dim i As Integer = 0
@@ -17,8 +18,12 @@ Friend Module Ui
         AddHandler t.Tick, Sub()
                                If i < steps.Length AndAlso steps(i)() Then i += 1
                                If Environment.GetEnvironmentVariable("UI_TRACE") = "1" Then Console.WriteLine(i & ": " & String.Join(",", OpenForms().Select(Function(f) f.GetType().Name & f.Enabled)))
+                               ' A window that never comes ends the run: closing the welcome window would end it
+                               ' with success, through the program's own End.
                                If Now > deadline Then
-                                   For Each f In OpenForms() : f.Close() : Next
+                                   Console.WriteLine("Stuck before step " & i & " with " & String.Join(",", OpenForms().Select(Function(f) f.GetType().Name)) & ": " & String.Join(" | ", Messages))
+                                   Console.Out.Flush()
+                                   Environment.Exit(1)
                                End If
                            End Sub
         Messages.Clear()
@@ -69,7 +74,10 @@ Friend Module Ui
                End Function
     End Function
 
-    ''' <summary>Puts the databases and the program's state back as the build made them.</summary>
+    ''' <summary>
+    ''' Puts the databases and the program's state back as the build made them; the first call of
+    ''' the run keeps the databases that the build copied.
+    ''' </summary>
     Friend Sub Fresh()
         ' The test runner's application base has no trailing separator, which the program's paths expect.
         moccFilePath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
@@ -78,9 +86,10 @@ Friend Module Ui
         moccFilePathTestResult = moccFilePath & "TestResult\"
         Dim dir As String = moccFilePath & "ExamMaterial/MaterialBase/"
         For Each db In {"dbfennoNorClient", "dbExamCourse"}
-            If Not File.Exists(dir & db & ".pristine") Then File.Copy(dir & db & ".mdb", dir & db & ".pristine")
+            If Not snapshot Then File.Copy(dir & db & ".mdb", dir & db & ".pristine", True)
             File.Copy(dir & db & ".pristine", dir & db & ".mdb", True)
         Next
+        snapshot = True
         fennoNorPersonID = 0
         moccCourseID = 1
         moccOfficialFlag = False

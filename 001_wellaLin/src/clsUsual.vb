@@ -83,7 +83,8 @@ Public Class clsUsual
                     myFlag = False
             End Select
             If myFlag Then
-                myList(I3) = d.Name
+                ' Entries end with a separator, which callers join file names to.
+                myList(I3) = d.Name.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
                 I3 += 1
             End If
             ' myList holds 27 names (indexes 0 to 26), so stop once it is full.

@@ -37,6 +37,7 @@ Public Class frmExamChoice
         frm.ShowDialog()
         ' The candidate window ends by hiding, after which Mono leaves this form disabled.
         Me.Enabled = True
+        frm.Dispose()
         If frm.myPersonID <= 0 Then Return False
         fennoNorPersonID = frm.myPersonID
         If frm.myExamPeriod > 0 Then myExamPeriod = frm.myExamPeriod
@@ -194,6 +195,7 @@ Public Class frmExamChoice
         Dim frm As New frmStandard
         frm.myexamAnsID = SelectedExamID()
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub btnPerson_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPerson.Click
@@ -204,6 +206,7 @@ Public Class frmExamChoice
     Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
         Dim frm As New FrmExamGradeExport
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub btnBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackup.Click
@@ -212,6 +215,7 @@ Public Class frmExamChoice
             moccBackupPath = frm.GetDirectory
             lbBackup.Text = moccBackupPath
         End If
+        frm.Dispose()
     End Sub
 
     ''' <summary>
