@@ -17,7 +17,6 @@ Friend Module Ui
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                If i < steps.Length AndAlso steps(i)() Then i += 1
-                               If Environment.GetEnvironmentVariable("UI_TRACE") = "1" Then Console.WriteLine(i & ": " & String.Join(",", OpenForms().Select(Function(f) f.GetType().Name & f.Enabled)))
                                ' A window that never comes ends the run: closing the welcome window would end it
                                ' with success, through the program's own End.
                                If Now > deadline Then
