@@ -13,8 +13,12 @@ Public Class StartTests
     Public Sub StartChecksModeCourseAndCodeThenListsTheCoursesExams()
         Fresh()
         Dim exams As Integer = -1
+        Dim code As String = ""
         Run(Main(),
-            OnForm(Of frmExamWelcome)(Sub(w) w.btnSave.PerformClick()), Answer(),
+            OnForm(Of frmExamWelcome)(Sub(w)
+                                          code = w.tbBatchExamCode.Text
+                                          w.btnSave.PerformClick()
+                                      End Sub), Answer(),
             OnForm(Of frmExamWelcome)(Sub(w)
                                           w.rbAlone.Checked = True
                                           w.btnSave.PerformClick()
@@ -33,6 +37,8 @@ Public Class StartTests
                                          exams = m.lbExam.Items.Count
                                          m.Close()
                                      End Sub))
+        ' The default exam-site code names the term: January still counts to the last year's A term.
+        Assert.Equal("MOCC" & (Now.Year + (Now.Month = 1)) & If(Now.Month >= 2 And Now.Month <= 7, "B", "A"), code)
         Assert.Contains("請選擇一項", Messages(0))
         Assert.Contains("一定要選考試科目", Messages(1))
         Assert.Contains("ab-123", Messages(2))
