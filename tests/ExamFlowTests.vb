@@ -157,6 +157,7 @@ Public Class ExamFlowTests
         Finally
             Mount(source, drive, False)
         End Try
+        Assert.Equal(If(mode = "rbConnect", "1", "0"), Scalar(moccDbExamClient, "Select Count(*) From [tbExamServer]"))
         Assert.Contains("找不到隨身碟", Messages(1))
         Assert.Contains("陳考生", Messages(2))
         Assert.True(File.Exists(source & "/" & target & My.Computer.Name & ".mdb"), Messages(2))
