@@ -165,11 +165,17 @@ Public Class ExamFlowTests
 
     <Fact>
     Public Sub GradedAnswerIsCopiedToTheChosenBackupFolder()
-        Dim backup As String = Path.Combine(Path.GetTempPath(), "fennoNorBackup" & Now.Ticks)
+        Dim backup As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fennoNorBackup" & Now.Ticks)).FullName
         RunMain("rbExercise", 1,
                 OnForm(Of frmExamChoice)(Sub(m) m.btnBackup.PerformClick()),
                 OnForm(Of frmGetDirectory)(Sub(d)
-                                               d.tbPathDirectory.Text = backup
+                                               ' Expand the drive and each folder down to the backup folder, then select it, as clicks do.
+                                               Dim node As TreeNode = d.tvwRoot.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = Path.GetPathRoot(backup))
+                                               For Each part In backup.Substring(node.Text.Length).Split("/"c)
+                                                   node.Expand()
+                                                   node = node.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = part)
+                                               Next
+                                               d.tvwRoot.SelectedNode = node
                                                d.btnOK.PerformClick()
                                            End Sub),
                 OnForm(Of frmExamChoice)(Sub(m)

@@ -27,7 +27,7 @@ Partial Class frmExamChoice
         Me.lbPerson.Font = New System.Drawing.Font("新細明體", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
         Me.lbPerson.Location = New System.Drawing.Point(12, 9)
         Me.lbPerson.Name = "lbPerson"
-        Me.lbPerson.Size = New System.Drawing.Size(400, 20)
+        Me.lbPerson.Size = New System.Drawing.Size(400, 24)
         '
         'lbExam
         '

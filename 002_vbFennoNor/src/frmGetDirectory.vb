@@ -39,7 +39,7 @@ Public Class frmGetDirectory
                 sRoot = di.Name '磁碟機名稱
                 ' Root nodes carry no Tag, so selecting a drive falls to Case Else and clears the
                 ' path box.
-                With tvwRoot.Nodes.Add(sRoot)
+                With tvwRoot.Nodes.Add(sRoot, sRoot)
                     .Nodes.Add(DUMMY)
                 End With
             End If
@@ -63,15 +63,15 @@ Public Class frmGetDirectory
     End Sub
 
     Private Sub AddFolders(ByVal nod As TreeNode)
-        ' FullPath joins node texts, so each child node's text must be the bare folder name.
-        Dim path As String = nod.FullPath
+        ' Each node's Name holds its full path: the drive name for a root, GetDirectories' path for a folder.
+        Dim path As String = nod.Name
         '取出所有子目錄
         Dim folders() As String = System.IO.Directory.GetDirectories(path)
         With nod
             Dim folder As String
             For Each folder In folders
                 '加入子目錄節點
-                With .Nodes.Add(System.IO.Path.GetFileName(folder))
+                With .Nodes.Add(folder, System.IO.Path.GetFileName(folder))
                     ' Tag marks the node as a folder for AfterSelect.
                     .Tag = ItemType.Directory
                     .Nodes.Add(DUMMY)
@@ -81,7 +81,7 @@ Public Class frmGetDirectory
     End Sub
 
     Private Sub AddFiles(ByVal nod As TreeNode)
-        Dim path As String = nod.FullPath
+        Dim path As String = nod.Name
         '取出所有子檔案
         Dim files() As String = System.IO.Directory.GetFiles(path)
     End Sub
@@ -95,7 +95,7 @@ Public Class frmGetDirectory
                     Case ItemType.File
                         DisplayFSIProperties(New FileInfo(.FullPath)) '更新檔案資訊
                     Case ItemType.Directory
-                        DisplayFSIProperties(New DirectoryInfo(.FullPath)) '更新目錄資訊
+                        DisplayFSIProperties(New DirectoryInfo(.Name)) '更新目錄資訊
                     Case Else
                         ClearProperties()
                 End Select
