@@ -66,6 +66,8 @@ Public Class WordTests
             New Object() {141, Item(3, 3), False, True, "點1", "點1"},
             New Object() {269, Item(2, 0, findText2:="Office"), False, True, "藍色", "藍色"},
             New Object() {271, Item(2, 0, findText2:="Office"), False, True, "藍色斜體", "藍色斜體"},
+            New Object() {117, Item(0, 0, findText2:="Word"), False, False, "紅色", "黑色"},
+            New Object() {119, Item(0, 0, findText2:="Word"), False, False, "正常", "加粗"},
             New Object() {291, Item(2, 2, findText:="舊字", findText2:="練習"), False, True, "1筆", "1筆"},
             New Object() {37, Item(1, 0), False, False, "1欄均寬等距", "2欄均寬等距"},
             New Object() {40, Item(1, 0), False, True, "0.75cm", "0.75cm"},

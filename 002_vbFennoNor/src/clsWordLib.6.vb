@@ -266,7 +266,7 @@ Partial Public Class clsWordLib
                 .MatchAllWordForms = False
             End With
 
-            .Find.Execute(FindText:=findText)
+            .Find.Execute()
 
             ' Word returns wdUndefined (9999999) for a match with mixed bold; the conversion to
             ' Boolean turns any nonzero value into True.
@@ -279,7 +279,7 @@ Partial Public Class clsWordLib
                     ' match.
                     Return "粗細不符"
                 End If
-                .Find.Execute(FindText:=findText)
+                .Find.Execute()
             End While
             Return NameFontBold(pFlag)
         End With
@@ -372,7 +372,7 @@ Handler:
                 .MatchAllWordForms = False
             End With
 
-            .Find.Execute(FindText:=findText)
+            .Find.Execute()
             If .Find.Found Then
                 pPreSize = .Font.Color
             End If
@@ -381,7 +381,7 @@ Handler:
                 If pSize <> pPreSize Then
                     Return "字顏色不一"
                 End If
-                .Find.Execute(FindText:=findText)
+                .Find.Execute()
             End While
             Return NameColor(pPreSize)
         End With

@@ -637,8 +637,8 @@ L1:
         Do While r <= r2
             c = c1
             Do While c <= c2
-                JudgeSheetCellsformulaHelf.Anstest = cw.getCellFormula(sheetIndex, r1, c1)
-                JudgeSheetCellsformulaHelf.Anstest2 = cw2.getCellFormula(sheetIndex, r1, c1)
+                JudgeSheetCellsformulaHelf.Anstest = cw.getCellFormula(sheetIndex, r, c)
+                JudgeSheetCellsformulaHelf.Anstest2 = cw2.getCellFormula(sheetIndex, r, c)
                 If Len(JudgeSheetCellsformulaHelf.Anstest) = 0 Then
                     JudgeSheetCellsformulaHelf.Anstest = "沒有公式"
                     myF = True
