@@ -57,7 +57,7 @@ Public Class clsUsual
                     cb.SelectedIndex = 1
                 End If
             Case Else
-                If cb.Items.Count > 1 Then
+                If cb.Items.Count > 0 Then
                     cb.SelectedIndex = 0
                 End If
         End Select
@@ -91,7 +91,7 @@ Public Class clsUsual
             If I3 = 27 Then Exit For
         Next
         cb.Items.clear
-        for i=I3-1 to 1 step -1
+        for i=I3-1 to 0 step -1
             cb.items.add(myList(i))
         next
         If cb.Items.Count > 0 Then cb.SelectedIndex = 0
