@@ -45,13 +45,13 @@ Module modExamFun
         myRow(0) = "ServerCallName" : myRow(1) = dbFileName.moccServerCallName : myRow(2) = OleDb.OleDbType.Char : myRow(3) = 20
         myTable.Rows.Add(myRow)
         myRow = myTable.NewRow()
-        myRow(0) = "OfficialExamIndex" : myRow(1) = myOfficialExamIndex : myRow(2) = OleDb.OleDbType.Boolean : myRow(3) = 20
+        myRow(0) = "OfficialExamIndex" : myRow(1) = myOfficialExamIndex : myRow(2) = OleDb.OleDbType.Integer : myRow(3) = 20
         myTable.Rows.Add(myRow)
         ' An ID of 1 or less is treated as "no server row yet", and a new row is inserted.
         If myServerID <= 1 Then
             SQL = "Insert Into [tbExamServer]"
             SQL &= " (ServerIp,ServerUserName,ServerCallName,  OfficialExamIndex, LoginDate, LogoutDate)"
-            SQL &= " Values(?,?,?, 0,now(),now())"
+            SQL &= " Values(?,?,?,?,now(),now())"
             CreateServerIPX = mydbp.InsertUpdateParameters(SQL, myTable, True)
         Else
             SQL = "Update [tbExamServer] set"

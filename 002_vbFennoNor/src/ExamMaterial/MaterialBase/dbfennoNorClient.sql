@@ -7,7 +7,7 @@ CREATE TABLE tbExamPerson(personID INTEGER PRIMARY KEY AUTOINCREMENT, personName
 CREATE TABLE tbExamClient(ClientID INTEGER PRIMARY KEY AUTOINCREMENT, identityCode TEXT, ClientCallName TEXT, getTotalGradeValue INTEGER);
 CREATE TABLE tbExamFiles(examAnsID INTEGER PRIMARY KEY, courseID INTEGER, examName TEXT, examFileName TEXT, standardFileName TEXT, TestFlag BOOLEAN);
 CREATE TABLE tbExamServer(ServerID INTEGER PRIMARY KEY AUTOINCREMENT, ServerIp TEXT, ServerUserName TEXT, ServerCallName TEXT,
-  OfficialExamIndex BOOLEAN, LoginDate DATETIME, LogoutDate DATETIME);
+  OfficialExamIndex INTEGER, LoginDate DATETIME, LogoutDate DATETIME);
 CREATE TABLE tbExamTest(TestID INTEGER PRIMARY KEY AUTOINCREMENT, ClientID INTEGER, ansFileName TEXT, ClientCallName TEXT, PersonTestName TEXT,
   starttestDate DATETIME, endTestDate DATETIME, FullGradeValue INTEGER, getGradevalue INTEGER);
 CREATE TABLE tbExamOfficeGrade(GradeID INTEGER PRIMARY KEY AUTOINCREMENT, TestID INTEGER, ClientCallName TEXT, ansFileName TEXT,
