@@ -82,7 +82,7 @@ Public Class FrmExamPersonInput
             Else
                 If cbIdentity.SelectedIndex = 0 Then
                     ' For a national ID the second character must be 1 for male and 2 for female.
-                    If Mid(myIdentityCode, 2, 1) <> IIf(myMaleFlag = 0, 2, 1) Then
+                    If Mid(myIdentityCode, 2, 1) <> IIf(myMaleFlag = 0, "2", "1") Then
                         myErrorSring &= vbCrLf & "性別與身分證號碼不符"
                     End If
                     If Not CheckIdentityCode(myIdentityCode) Then
