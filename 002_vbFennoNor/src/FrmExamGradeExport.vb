@@ -50,10 +50,10 @@ Public Class FrmExamGradeExport
             Case Else
                 Exit Sub
         End Select
-        If System.IO.Directory.Exists(targetDrive) = False Then
-            System.IO.Directory.CreateDirectory(targetDrive)
-        End If
         Try
+            If System.IO.Directory.Exists(targetDrive) = False Then
+                System.IO.Directory.CreateDirectory(targetDrive)
+            End If
             Dim targetFileName As String = targetDrive + miniDbExamMmdb + dbFileName.moccClientCallName + ".mdb"
             ' File.Copy without overwrite throws if the target exists, so an earlier export is
             ' deleted first.
