@@ -32,8 +32,7 @@ Public Class clssqlAccess
 	End Sub
 
 	Sub New(ByVal mydbfile As String)
-		' On failure the message box is shown and the object is still built with an unopened
-		' connection, so later calls on it fail.
+		' On failure the message box is shown and the error is passed on to the caller.
 		On Error GoTo L0
 		Dim myDataFileName As String = mypath & mydbfile
 
@@ -49,6 +48,7 @@ Public Class clssqlAccess
 		Exit Sub
 L0:
 		MsgBox(mydbfile & "Err:" + Err.Description & "SSS" & Err.Number)
+		Throw Err.GetException()
 	End Sub
 	Sub New(ByVal mydbfile As String, ByVal Password As String)
 		On Error GoTo L0
@@ -67,13 +67,14 @@ L0:
 		Exit Sub
 L0:
 		MsgBox(mydbfile & "Err:" + Err.Description & "SSS" & Err.Number)
+		Throw Err.GetException()
 	End Sub
 	Function dbDataSet(ByVal oQuery As String) As Data.DataSet
 		'執行查詢時回傳 DataSet
 
 		oData = New OleDb.OleDbDataAdapter(oQuery, oConn)
-		' resultSet belongs to the instance, so each call fills into the same DataSet and returns
-		' that same object.
+		' Each call fills a new DataSet, so rows of an earlier query are not mixed in.
+		resultSet = New Data.DataSet
 		oData.Fill(resultSet)
 		Return resultSet
 	End Function
@@ -85,7 +86,7 @@ L0:
 		oData.Fill(ot)
 		Return ot
 L0:
-		Return ot
+		Throw Err.GetException()
 	End Function
 	Sub CommandExecute(ByVal oQuery As String)
 		'執行具有參數的sql指令，例如insert into
@@ -98,15 +99,15 @@ Again:
 			oDitm.ExecuteNonQuery()
 			SecondExcute = False
 		Catch ex As Exception
-			' The command is tried once more; a second failure shows the message and ends the
-			' loop.
+			' The command is tried once more; a second failure shows the message and is passed on
+			' to the caller.
 			If SecondExcute = False Then
 				If oComm IsNot Nothing Then oComm.CommandTimeout = 200
 				SecondExcute = True
 			Else
 				SecondExcute = False
 				MsgBox(ex.Message, MsgBoxStyle.Exclamation, "錯誤訊息")
-
+				Throw
 			End If
 		End Try
 
@@ -200,7 +201,7 @@ Again:
 		End If
 
 	End Function
-	Function CommandExecuteScalarLong(ByVal oQuery As String) As Single
+	Function CommandExecuteScalarLong(ByVal oQuery As String) As Long
 		' 傳回得到的值，作用於 統計查詢時的:longs
 		On Error GoTo L0
 		Dim ComUpdate As New OleDb.OleDbCommand(oQuery, oConn)
@@ -276,8 +277,9 @@ L0:
 		'OleDbConnection 的物件是完全不用寫出來的。
 		oConn = New OleDb.OleDbConnection(strConn)
 		oData = New OleDb.OleDbDataAdapter(strSQL, oConn)
+		resultSet = New Data.DataSet
 
-		' An OleDbException is caught with no message; resultSet is returned either way.
+		' An OleDbException is passed on to the caller; other errors show a message and resultSet is returned.
 		Try
 			'  同時開啟連結
 			oConn.Open()
@@ -288,7 +290,7 @@ L0:
 			oConn.Close()
 
 		Catch myerr As OleDb.OleDbException
-
+			Throw
 		Catch ex As Exception
 			MsgBox(ex.Message & vbCrLf & ex.StackTrace)
 		Finally
