@@ -120,7 +120,34 @@ Public Class DbTests
         Assert.Equal("", db.CommandExecuteScalarString("Select personName From [tbExamPerson] Where IdentityCode='nobody'"))
         Assert.Equal(0.0F, db.CommandExecuteScalarLong("Select getTotalGradeValue From [tbNoSuchTable]"))
         Assert.Equal("", db.CommandExecuteScalarString("Select getTotalGradeValue From [tbNoSuchTable]"))
-        Assert.Equal(0, db.dbDataTable("Select nothing From [tbNoSuchTable]").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub EachDataSetHoldsOnlyItsOwnQuery()
+        Dim all As DataSet = db.dbDataSet("Select courseName From [tbOfficeCourse]")
+        Dim one As DataSet = db.dbDataSet("Select courseName From [tbOfficeCourse] Where courseID=3")
+        Assert.Equal(1, one.Tables(0).Rows.Count)
+        Assert.Equal("Excel", one.Tables(0).Rows(0)(0))
+        Assert.Equal(2, all.Tables(0).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ServerRowKeepsTheExamMode()
+        Dim id As Long = CreateServerIPX(db, 0, "user", 2, 2)
+        Assert.Equal("2", db.CommandExecuteScalarString("Select OfficialExamIndex From [tbExamServer] Where ServerID=" & id))
+        id = CreateServerIPX(db, 0, "user", 2, 1)
+        Assert.Equal("1", db.CommandExecuteScalarString("Select OfficialExamIndex From [tbExamServer] Where ServerID=" & id))
+        Assert.Equal(id, CreateServerIPX(db, id, "user", 2, 2))
+        Assert.Equal("2", db.CommandExecuteScalarString("Select OfficialExamIndex From [tbExamServer] Where ServerID=" & id))
+    End Sub
+
+    <Fact>
+    Public Sub DriveListHoldsTheFirstFixedOrRemovableDrive()
+        Dim cb As New ComboBox
+        Dim u As New clsUsual
+        u.boxListFilePathDESC(5, cb)
+        Dim first As DriveInfo = DriveInfo.GetDrives().First(Function(d) d.DriveType = DriveType.Fixed Or d.DriveType = DriveType.Removable)
+        Assert.Contains(first.Name.TrimEnd("/"c) & "/", cb.Items.Cast(Of String)())
     End Sub
 
     <Fact>

@@ -118,16 +118,16 @@ Public Class ExamFlowTests
         Assert.Equal({"2之1X301_1.jpg", "2之1", "2之2X301_2.jpg", "2之1"}, seen.ToArray())
     End Sub
 
-    Private Sub Mount(ByVal source As String, ByVal target As String, ByVal bind As Boolean)
-        Dim p = Process.Start("sh", "-c """ & If(bind, "mount --bind " & source & " ", "umount ") & target & """")
+    Private Sub Mount(ByVal source As String, ByVal target As String, ByVal bind As Boolean, Optional ByVal options As String = "")
+        Dim p = Process.Start("sh", "-c """ & If(bind, "mount --bind " & options & source & " ", "umount ") & target & """")
         p.WaitForExit()
         Assert.Equal(0, p.ExitCode)
     End Sub
 
     ''' <summary>
-    ''' The grades go to a drive that the program finds; a drive gone before the export gives the
-    ''' message. Connected mode writes to fennoNorCopy under the fallback name, a standalone exam to
-    ''' fennoNorBatch under its exam-site code.
+    ''' The grades go to a drive that the program finds; a drive gone before the export, or one
+    ''' that is write-protected, gives the message. Connected mode writes to fennoNorCopy under the
+    ''' fallback name, a standalone exam to fennoNorBatch under its exam-site code.
     ''' </summary>
     <Theory>
     <InlineData("rbConnect", "fennoNorCopy/ExamLN_1")>
@@ -149,8 +149,13 @@ Public Class ExamFlowTests
                                                   End Sub), Answer(),
                     OnForm(Of FrmExamGradeExport)(Sub(x)
                                                       Directory.CreateDirectory(drive)
-                                                      Mount(source, drive, True)
+                                                      Mount(source, drive, True, "-o ro ")
                                                       x.btnReLoad.PerformClick()
+                                                      x.btnConvert.PerformClick()
+                                                  End Sub), Answer(),
+                    OnForm(Of FrmExamGradeExport)(Sub(x)
+                                                      Mount(source, drive, False)
+                                                      Mount(source, drive, True)
                                                       x.btnConvert.PerformClick()
                                                   End Sub), Answer(),
                     OnForm(Of frmExamChoice)(Sub(m) m.Close()))
@@ -159,8 +164,9 @@ Public Class ExamFlowTests
         End Try
         Assert.Equal(If(mode = "rbConnect", "1", "0"), Scalar(moccDbExamClient, "Select Count(*) From [tbExamServer]"))
         Assert.Contains("找不到隨身碟", Messages(1))
-        Assert.Contains("陳考生", Messages(2))
-        Assert.True(File.Exists(source & "/" & target & My.Computer.Name & ".mdb"), Messages(2))
+        Assert.DoesNotContain("陳考生", Messages(2))
+        Assert.Contains("陳考生", Messages(3))
+        Assert.True(File.Exists(source & "/" & target & My.Computer.Name & ".mdb"), Messages(3))
     End Sub
 
     <Fact>

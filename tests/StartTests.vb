@@ -57,6 +57,7 @@ Public Class StartTests
         Run(Main(),
             Welcome("rbAlone", 1),
             OnForm(Of FrmExamPersonInput)(Sub(p) p.btnSave.PerformClick()), Answer(),
+            Person("李美", "F", False), Answer(),
             Person("李美", "F222222220", False), Answer(),
             Person("李美", "F222222222", False), Answer("Yes"),
             OnForm(Of frmExamChoice)(Sub(m)
@@ -72,10 +73,11 @@ Public Class StartTests
         Assert.Contains("名字空欄", Messages(0))
         Assert.Contains("性別未選項", Messages(0))
         Assert.Contains("身分證空欄", Messages(0))
-        Assert.Contains("身分證驗證錯誤", Messages(1))
-        Assert.DoesNotContain("性別與身分證號碼不符", Messages(1))
-        Assert.Contains("座位空欄", Messages(3))
-        Assert.Contains("您確定要修正", Messages(4))
+        Assert.Contains("性別與身分證號碼不符", Messages(1))
+        Assert.Contains("身分證驗證錯誤", Messages(2))
+        Assert.DoesNotContain("性別與身分證號碼不符", Messages(2))
+        Assert.Contains("座位空欄", Messages(4))
+        Assert.Contains("您確定要修正", Messages(5))
         Assert.Equal(newID, fennoNorPersonID)
         Assert.Equal("李美華", Scalar(moccDbExamClient, "Select personName From [tbExamPerson] Where personID=" & newID))
         Assert.Equal("1", Scalar(moccDbExamClient, "Select Count(*) From [tbExamPerson] Where personID>1"))
