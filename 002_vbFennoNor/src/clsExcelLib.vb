@@ -40,13 +40,11 @@ Public Class clsExcelLib
     Sub New()
 
         xlsApp = New Excel.Application
-        xlsApp = New Excel.Application
         xlsApp.Visible = True    '設置為可見
 
     End Sub
     Sub New(ByVal visibleFlag As Boolean)
 
-        xlsApp = New Excel.Application
         xlsApp = New Excel.Application
         xlsApp.Visible = visibleFlag
     End Sub
@@ -74,7 +72,7 @@ Public Class clsExcelLib
         '開啟加入試題資料
 
 
-        xlsWorkBook = xlsApp.Workbooks.Open(FileName)
+        xlsWorkBook = xlsApp.Workbooks.Open(FileName, , isReadOnly)
 
         xlsWorkBook.Activate()
         xlsApp.Visible = isVisible
@@ -106,33 +104,29 @@ Public Class clsExcelLib
         xlsApp.Visible = isVisible
     End Sub
     ''' <summary>
-    ''' Any failure, such as a bad path, is swallowed, so the caller cannot tell whether the file
-    ''' was written.
+    ''' Any failure, such as a bad path, raises to the caller.
     ''' </summary>
     Public Sub SaveAs(ByVal FileName As String) '存檔
-        On Error GoTo L0
         Dim Missing As Object = Type.Missing
         xlsWorkBook.SaveAs(FileName)
 L0:
     End Sub
     ''' <summary>
-    ''' As with the other SaveAs, any failure ends here without a message.
+    ''' As with the other SaveAs, any failure raises to the caller.
     ''' </summary>
     Sub SaveAs(ByVal FileName As String, ByVal passWord As String)
-        On Error GoTo L0
         Dim Missing As Object = Type.Missing
         Dim fileNameLocal As String
         fileNameLocal = FileName
-        xlsWorkBook.SaveAs(fileNameLocal, XlSaveAsAccessMode.xlNoChange, passWord)
+        xlsWorkBook.SaveAs(fileNameLocal, , passWord)
         Exit Sub
 L0:
     End Sub
 
     ''' <summary>
     ''' Saves in place and loops until the save counts as done. When fennoNortimeOutFlag is False,
-    ''' any exception also counts as done, so a failed save is dropped without notice. When True,
-    ''' each failure shows a modal prompt and the save is retried after the prompt closes, with no
-    ''' limit on the number of retries.
+    ''' any exception raises to the caller. When True, each failure shows a modal prompt and the
+    ''' save is retried after the prompt closes, with no limit on the number of retries.
     ''' </summary>
     Sub Save(ByVal fennoNortimeOutFlag As Boolean)
         Dim saveFlag As Boolean = False
@@ -151,7 +145,7 @@ L0:
                     If enterCount >= 10 Then
                     End If
                 Else
-                    saveFlag = True
+                    Throw
                 End If
             Finally
             End Try
@@ -268,8 +262,8 @@ L0:
         Dim xlsWorkSheet As Excel.Worksheet
 
         xlsWorkSheet = xlsWorkBook.Sheets.Item(sheetIndex)
-        ' Only code 1 gives "直向"; every other value gives "縱向".
-        GetPageSetupOrientation = IIf(xlsWorkSheet.PageSetup.Orientation = 1, "直向", "縱向")
+        ' Only code 1 gives "直向"; every other value gives "橫向".
+        GetPageSetupOrientation = IIf(xlsWorkSheet.PageSetup.Orientation = 1, "直向", "橫向")
         Exit Function
 L0:
         GetPageSetupOrientation = ""
@@ -1167,9 +1161,9 @@ L0:
 
         xlsWorkSheetChart = xlsWorkBook.Sheets.Item(sheetIndex)
         xlsWorkSheetAxes = xlsWorkSheetChart.Axes(, XlAxisGroup.xlPrimary)
-        ' Orientation 0 gives "橫式" and any other value gives "直式". The value axis uses
+        ' Orientation xlHorizontal gives "橫式" and any other value gives "直式". The value axis uses
         ' NameChartOrientation instead.
-        GetSheetChartXaxisTitleOrientation = IIf(xlsWorkSheetAxes.Item(XlAxisType.xlCategory, XlAxisGroup.xlPrimary).AxisTitle.Orientation = 0, "橫式", "直式")
+        GetSheetChartXaxisTitleOrientation = IIf(xlsWorkSheetAxes.Item(XlAxisType.xlCategory, XlAxisGroup.xlPrimary).AxisTitle.Orientation = XlOrientation.xlHorizontal, "橫式", "直式")
         Exit Function
 L0:
         GetSheetChartXaxisTitleOrientation = ""
@@ -1258,7 +1252,7 @@ L0:
 
         xlsWorkSheetChart = xlsWorkBook.Sheets.Item(sheetIndex)
         xlsWorkSheetAxes = xlsWorkSheetChart.Axes(, XlAxisGroup.xlPrimary)
-        GetSheetChartZaxisMinimumScale = NameAlignment(xlsWorkSheetAxes.Item(XlAxisType.xlValue, IIf(AxisPrimaryFlag, XlAxisGroup.xlPrimary, XlAxisGroup.xlSecondary)).MinimumScale)
+        GetSheetChartZaxisMinimumScale = xlsWorkSheetAxes.Item(XlAxisType.xlValue, IIf(AxisPrimaryFlag, XlAxisGroup.xlPrimary, XlAxisGroup.xlSecondary)).MinimumScale.ToString
         Exit Function
 L0:
         GetSheetChartZaxisMinimumScale = ""
@@ -1270,7 +1264,7 @@ L0:
 
         xlsWorkSheetChart = xlsWorkBook.Sheets.Item(sheetIndex)
         xlsWorkSheetAxes = xlsWorkSheetChart.Axes(, XlAxisGroup.xlPrimary)
-        GetSheetChartZaxisMaximumScale = NameAlignment(xlsWorkSheetAxes.Item(XlAxisType.xlValue, IIf(AxisPrimaryFlag, XlAxisGroup.xlPrimary, XlAxisGroup.xlSecondary)).MaximumScale)
+        GetSheetChartZaxisMaximumScale = xlsWorkSheetAxes.Item(XlAxisType.xlValue, IIf(AxisPrimaryFlag, XlAxisGroup.xlPrimary, XlAxisGroup.xlSecondary)).MaximumScale.ToString
         Exit Function
 L0:
         GetSheetChartZaxisMaximumScale = ""
@@ -1284,7 +1278,7 @@ L0:
 
         xlsWorkSheetChart = xlsWorkBook.Sheets.Item(sheetIndex)
         xlsWorkSheetAxes = xlsWorkSheetChart.Axes(, XlAxisGroup.xlPrimary)
-        GetSheetChartZaxisMajorUnit = NameAlignment(xlsWorkSheetAxes.Item(XlAxisType.xlValue, IIf(AxisPrimaryFlag, XlAxisGroup.xlPrimary, XlAxisGroup.xlSecondary)).MajorUnit)
+        GetSheetChartZaxisMajorUnit = xlsWorkSheetAxes.Item(XlAxisType.xlValue, IIf(AxisPrimaryFlag, XlAxisGroup.xlPrimary, XlAxisGroup.xlSecondary)).MajorUnit.ToString
         Exit Function
 L0:
         GetSheetChartZaxisMajorUnit = ""
@@ -1296,7 +1290,7 @@ L0:
 
         xlsWorkSheetChart = xlsWorkBook.Sheets.Item(sheetIndex)
         xlsWorkSheetAxes = xlsWorkSheetChart.Axes(, XlAxisGroup.xlPrimary)
-        GetSheetChartZaxisMinorUnit = NameAlignment(xlsWorkSheetAxes.Item(XlAxisType.xlValue, IIf(AxisPrimaryFlag, XlAxisGroup.xlPrimary, XlAxisGroup.xlSecondary)).MinorUnit)
+        GetSheetChartZaxisMinorUnit = xlsWorkSheetAxes.Item(XlAxisType.xlValue, IIf(AxisPrimaryFlag, XlAxisGroup.xlPrimary, XlAxisGroup.xlSecondary)).MinorUnit.ToString
         Exit Function
 L0:
         GetSheetChartZaxisMinorUnit = ""
@@ -1672,7 +1666,7 @@ L0:
     End Function
 
     ''' <summary>
-    ''' Codes with no name here come back as the number itself; e.g. 3 gives "3".
+    ''' Codes with no name here come back as the number itself; e.g. 42 gives "42".
     ''' </summary>
     Private Function namePaperSize(ByVal SizeIndex As Integer) As String
         namePaperSize = ""
@@ -1682,6 +1676,7 @@ L0:
             Case 2
                 namePaperSize = "LetterS"
             Case 3
+                namePaperSize = "Tabloid"
             Case 4
                 namePaperSize = "Ledger"
             Case 5
@@ -1689,7 +1684,7 @@ L0:
             Case 6
                 namePaperSize = "Statement"
             Case 7
-                namePaperSize = "Tabloid"
+                namePaperSize = "Executive"
             Case 8
                 namePaperSize = "A3"
             Case 9
@@ -2113,6 +2108,9 @@ L0:
         myWorkSheet.Activate()
         Dim cellValue As String = myWorkSheet.Cells(1, 1)
         MsgBox(cellValue)
+        myWorkBook.Close()
+        myExcel.Quit()
+        releaseObject(myExcel)
 
     End Sub
     Function chartTest() As String
