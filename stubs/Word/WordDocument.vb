@@ -770,6 +770,8 @@ Namespace Microsoft.Office.Interop.Word
             Dim s As Integer = owner.S
             Dim e As Integer = owner.E
             Dim goesOn As Boolean = _Found AndAlso s = lastS AndAlso e = lastE
+            ' Word keeps no note of where a series of searches began: one that goes on with wdFindContinue wraps again from the last hit.
+            If goesOn AndAlso Me.Wrap = WdFindWrap.wdFindContinue Then origin = e : wrapped = False
             Dim hit As Integer = -1
             If Me.Text <> "" Then
                 If Not goesOn Then
