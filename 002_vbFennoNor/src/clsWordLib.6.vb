@@ -23,7 +23,7 @@ Partial Public Class clsWordLib
 		End If
 		
 		With oWordApplic.Selection
-			.HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory, Extend:=Microsoft.Office.Interop.Word.WdMovementType.wdExtend)
+			.HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory)
 			.Start = 0
 			
 			.Find.ClearFormatting()
@@ -33,7 +33,7 @@ Partial Public Class clsWordLib
 				' only feeds GetContentFindTextFlag.
 				.Text = replaceText
 				.Forward = True
-				.Wrap = Microsoft.Office.Interop.Word.WdFindWrap.wdFindContinue
+				.Wrap = Microsoft.Office.Interop.Word.WdFindWrap.wdFindStop
 				.Format = False
 				.MatchCase = False
 				.MatchWholeWord = False
@@ -79,7 +79,7 @@ Partial Public Class clsWordLib
 			Exit Function
 		End If
 		With oWordApplic.Selection
-			.HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory, Extend:=Microsoft.Office.Interop.Word.WdMovementType.wdExtend)
+			.HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory)
 			.Start = 0
 			
 			.Find.ClearFormatting()
@@ -87,7 +87,7 @@ Partial Public Class clsWordLib
 			With .Find
 				.Text = replaceText
 				.Forward = True
-				.Wrap = Microsoft.Office.Interop.Word.WdFindWrap.wdFindContinue
+				.Wrap = Microsoft.Office.Interop.Word.WdFindWrap.wdFindStop
 				.Format = False
 				.MatchCase = False
 				.MatchWholeWord = False
@@ -128,14 +128,14 @@ Partial Public Class clsWordLib
 		End If
 		
 		With oWordApplic.Selection
-			.HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory, Extend:=Microsoft.Office.Interop.Word.WdMovementType.wdExtend)
+			.HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory)
 			.Start = 0
 			.Find.ClearFormatting()
 			
 			With .Find
 				.Text = replaceText
 				.Forward = True
-				.Wrap = Microsoft.Office.Interop.Word.WdFindWrap.wdFindContinue
+				.Wrap = Microsoft.Office.Interop.Word.WdFindWrap.wdFindStop
 				.Format = False
 				.MatchCase = False
 				.MatchWholeWord = False
@@ -165,8 +165,7 @@ Partial Public Class clsWordLib
 	
 	
 	''' <summary>
-	''' pg = 0 searches from the document start. Otherwise the search starts pg paragraphs down,
-	''' after extending the selection by one character.
+	''' pg = 0 searches from the document start. Otherwise the search starts pg paragraphs down.
 	''' </summary>
 	Public Function GetContentFindAllFontItalic(ByVal findText As String, ByVal replaceText As String, ByVal findAllFlag As Boolean, ByVal pg As Integer) As String
 		
@@ -180,13 +179,14 @@ Partial Public Class clsWordLib
 		End If
 		With oWordApplic.Selection
 			If pg = 0 Then
-				.HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory, Extend:=Microsoft.Office.Interop.Word.WdMovementType.wdExtend)
+				.HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory)
 				.Start = 0
 			Else
 				.HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory)
 				.Start = 0
 				.MoveDown(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdParagraph, Count:=pg)
 				.MoveRight(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdCharacter, Count:=1, Extend:=Microsoft.Office.Interop.Word.WdMovementType.wdExtend)
+				.Collapse()
 			End If
 			
 			.Find.ClearFormatting()
@@ -194,7 +194,7 @@ Partial Public Class clsWordLib
 			With .Find
 				.Text = replaceText
 				.Forward = True
-				.Wrap = Microsoft.Office.Interop.Word.WdFindWrap.wdFindContinue
+				.Wrap = Microsoft.Office.Interop.Word.WdFindWrap.wdFindStop
 				.Format = False
 				.MatchCase = False
 				.MatchWholeWord = False
@@ -248,6 +248,7 @@ Partial Public Class clsWordLib
                 ' Here pg counts lines, not paragraphs as in the italic check.
                 .MoveDown(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdLine, Count:=pg)
                 .MoveRight(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdCharacter, Count:=1, Extend:=Microsoft.Office.Interop.Word.WdMovementType.wdExtend)
+                .Collapse()
             End If
             .Find.ClearFormatting()
 
@@ -301,7 +302,7 @@ Handler:
         End If
 
         With oWordApplic.Selection
-            .HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory, Extend:=Microsoft.Office.Interop.Word.WdMovementType.wdExtend)
+            .HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory)
             .Start = 0
 
             .Find.ClearFormatting()
@@ -309,7 +310,7 @@ Handler:
             With .Find
                 .Text = replaceText
                 .Forward = True
-                .Wrap = Microsoft.Office.Interop.Word.WdFindWrap.wdFindContinue
+                .Wrap = Microsoft.Office.Interop.Word.WdFindWrap.wdFindStop
                 .Format = False
                 .MatchCase = False
                 .MatchWholeWord = False
@@ -356,6 +357,7 @@ Handler:
                 .Start = 0
                 .MoveDown(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdLine, Count:=pg)
                 .MoveRight(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdCharacter, Count:=1, Extend:=Microsoft.Office.Interop.Word.WdMovementType.wdExtend)
+                .Collapse()
             End If
             .Find.ClearFormatting()
 
@@ -401,7 +403,7 @@ Handler:
         End If
 
         With oWordApplic.Selection
-            ' Unlike the other whole-document checks, the selection is collapsed to the start
+            ' As in the other whole-document checks, the selection is collapsed to the start
             ' rather than extended.
             .HomeKey(Unit:=Microsoft.Office.Interop.Word.WdUnits.wdStory)
             .Start = 0
@@ -421,8 +423,8 @@ Handler:
                 .MatchAllWordForms = False
             End With
 
-            ' Execute is given findText, which overrides the replaceText set above.
-            .Find.Execute(FindText:=findText)
+            ' Execute() passes no text, so the text searched is replaceText, as in the other checks.
+            .Find.Execute()
             If .Find.Found Then
                 pPreSize = .Font.Underline
             End If
@@ -430,13 +432,13 @@ Handler:
             While .Find.Found And findAllFlag
                 pSize = .Font.Underline
                 If pSize <> pPreSize Then
-                    pSize = 0
+                    pPreSize = 0
                     Exit While
                 End If
-                .Find.Execute(FindText:=findText)
+                .Find.Execute()
             End While
 
-            ' The underline style of the first match is what is passed to NameUnderLine.
+            ' The underline style shared by every match, or 0 when they differ, is passed to NameUnderLine.
             zz_GetContentFindAllUnderLine = NameUnderLine(CInt(pPreSize))
         End With
     End Function
