@@ -20,9 +20,9 @@ Partial Public Class clsWordLib
             Return ""
         End If
         With oWordApplic.Selection
-            ' Extending home and forcing Start to 0 makes the search begin at the very start of
+            ' Collapsing home and forcing Start to 0 makes the search begin at the very start of
             ' the document.
-            .HomeKey(Unit:=Word.WdUnits.wdStory, Extend:=Word.WdMovementType.wdExtend)
+            .HomeKey(Unit:=Word.WdUnits.wdStory)
             .Start = 0
             .Find.ClearFormatting()
             With .Find
@@ -215,8 +215,8 @@ L0:
         With oWordApplic.Selection
             returnText18 = ""
             ' Paragraphs and Characters are 1-based, so cIndex = 1 is the first character of
-            ' paragraph pg.
-            oRange = oDocument.Range(Start:=oDocument.Paragraphs(pg).Range.Characters(cIndex).Start, End:=oDocument.Paragraphs(pg).Range.Characters(cIndex).End)
+            ' paragraph pg; pg = 0 reads from the first paragraph.
+            oRange = oDocument.Range(Start:=oDocument.Paragraphs(Max(pg, 1)).Range.Characters(cIndex).Start, End:=oDocument.Paragraphs(Max(pg, 1)).Range.Characters(cIndex).End)
             returnText18 = oRange.Text
 
             If pg = 0 Then
@@ -265,6 +265,7 @@ L0:
         returnText21 = 0
         With oWordApplic.Selection
             returnText18 = ""
+            oRange = oDocument.Range(Start:=oDocument.Paragraphs(Max(pg, 1)).Range.Characters(cIndex).Start, End:=oDocument.Paragraphs(Max(pg, 1)).Range.Characters(cIndex).End)
             If pg = 0 Then
                 .HomeKey(Unit:=Word.WdUnits.wdStory, Extend:=Word.WdMovementType.wdExtend)
                 .Start = 0
@@ -292,9 +293,9 @@ L0:
             .Find.Execute()
             If .Find.Found = True And Len(oRange.Text) = 1 Then
                 returnText18 = AscW(.Find.Text).ToString()
-                ' Size comes first, then italic, bold and colour, e.g. "12pt斜體加粗" followed by the
-                ' colour name.
-                returnText18 = .Font.Size.ToString & "pt"
+                ' The code comes first, then size, italic, bold and colour, e.g. "6512pt斜體加粗"
+                ' followed by the colour name.
+                returnText18 += .Font.Size.ToString & "pt"
                 returnText18 += IIf(.Font.Italic = True, "斜體", "")
                 ' This method labels bold as "加粗", while the others use "粗字". Expected answers
                 ' have to match the label of the method that produced them.
@@ -321,6 +322,7 @@ L0:
             ' Selecting paragraph pg positions the selection there. pg outside 1 to the paragraph
             ' count raises an error, which returns "".
             oDocument.Paragraphs(pg).Range.Select()
+            oRange = oDocument.Paragraphs(pg).Range
 
             oRange.Find.ClearFormatting()
 
