@@ -114,6 +114,44 @@ Public Class WordTests
     End Sub
 
     <Fact>
+    Public Sub FindLoopsReadEveryMatchOnceAndEnd()
+        ' Paragraphs 9 and 10 (after the table's four): "xq xq 0123456789" in one format, then "zk" underlined once and "zk zk" twice.
+        Dim cw As clsWordLib = Open(Changed(Sub(r) r.Element("Section").Add(
+            XElement.Parse("<Paragraph><Run Name=""Arial"" Size=""14"" Italic=""-1"" Bold=""-1"" Spacing=""2"" Position=""3"" Underline=""1"">xq xq 0123456789</Run></Paragraph>"),
+            XElement.Parse("<Paragraph><Run Underline=""1"" UnderlineColor=""255"">zk</Run><Run Underline=""2"" UnderlineColor=""255"">zk zk</Run></Paragraph>"))))
+        Assert.Equal("2pt", cw.GetContentFindAllFontSpacing("", "xq", True))
+        Assert.Equal("Arial", cw.GetContentFindAllFontName("", "xq", True))
+        Assert.Equal("14", cw.GetContentFindAllFontSize("", "xq", True))
+        Assert.Equal("斜體", cw.GetContentFindAllFontItalic("", "xq", True, 0))
+        Assert.Equal("斜體", cw.GetContentFindAllFontItalic("", "xq", True, 3))
+        Assert.Equal("加粗", cw.GetContentFindAllFontBold("", "xq", 3))
+        Assert.Equal("3pt", cw.zz_GetContentFindAllFontPosition("", "xq", True))
+        Assert.Equal(cw.NameUnderLine(1), cw.zz_GetContentFindAllUnderLine("", "xq", True))
+        Assert.Equal(cw.NameUnderLine(0), cw.zz_GetContentFindAllUnderLine("", "zk", True))
+        ' The second "x" of paragraph 9 with ten characters after it; a third one is not there.
+        Assert.Equal("xq 01234567", cw.GetParagraphsFindCharAscW(9, 2, AscW("x"c)))
+        Assert.Equal("字元不符", cw.GetParagraphsFindCharAscW(9, 3, AscW("x"c)))
+        Assert.Equal("12014pt斜體加粗黑色", cw.GetParagraphsFindCharAscWSizeColorItalicBold(9, 2, AscW("x"c)))
+        ' Formats A, B, B: one change, at the second hit.
+        Assert.Equal("3Times New Roman" & cw.NameUnderLine(1) & "12pt黑色2Times New Roman" & cw.NameUnderLine(2) & "12pt黑色",
+                     cw.GetParagraphsFindAllFontProperty("zk"))
+        ' With the cursor left in paragraph 2, the underline colour check still reads the later matches.
+        cw.GetParagraphsFindFontColor(2, "Office")
+        Assert.Equal(cw.NameWdColor(255), cw.zz_GetContentFindAllUnderLineColor("", "zk", True))
+    End Sub
+
+    <Fact>
+    Public Sub CharacterAndShadingLookupsReadTheirOwnRange()
+        Dim cw As clsWordLib = Open("std.doc")
+        ' Paragraph 2's "練習" run: texture 100 (10%) on yellow.
+        Assert.Equal("10%黃色", cw.zz_GetContentFindFontShading("", "練習", 2))
+        ' Paragraph 0 reads from the first paragraph, as its search does.
+        Assert.Equal("人" & AscW("人"c), cw.zz_GetContentFindFontCharAscW(0, 1, AscW("人"c)))
+        ' The first character of paragraph 1: its code, 18 pt, bold, red.
+        Assert.Equal(AscW("人"c) & "18pt加粗紅色", Open("std.doc").zz_GetContentFindFontCharAscWSizeItalicBoldColor(1, 1, AscW("人"c)))
+    End Sub
+
+    <Fact>
     Public Sub ToleranceChecksAcceptNearValuesOnly()
         Dim cw2 As clsWordLib = Open("std.doc")
         ' A shape 0.9% wider than the answer passes the 2% rule; cand.doc's 5.8% fails it (see above).

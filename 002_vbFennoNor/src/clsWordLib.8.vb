@@ -203,6 +203,7 @@ Re:     On Error GoTo ex1
             ' character.
             oSelection.Collapse(Direction:=WdCollapseDirection.wdCollapseEnd)    '完成後往下位移一段,繼續搜尋
             oSelection.MoveDown(Unit:=WdUnits.wdParagraph, Count:=1, Extend:=WdMovementType.wdExtend)
+            oSelection.Find.Execute()
         End While
         oSelection = Nothing
 
@@ -243,7 +244,7 @@ Re:     On Error GoTo ex1
             ' stays "".
             If cIndex = count Then
                 GetParagraphsFindCharAscWSizeColorItalicBold = AscW(oSelection.Find.Text).ToString
-                GetParagraphsFindCharAscWSizeColorItalicBold = oSelection.Font.Size.ToString & "pt"
+                GetParagraphsFindCharAscWSizeColorItalicBold += oSelection.Font.Size.ToString & "pt"
                 GetParagraphsFindCharAscWSizeColorItalicBold += IIf(oSelection.Font.Italic = -1, "斜體", "")
                 ' This method labels bold "加粗", while the other methods use "粗字". Expected answers
                 ' are compared as exact strings, so they must use the label of the method that
@@ -255,6 +256,7 @@ Re:     On Error GoTo ex1
             count = count + 1
             oSelection.Collapse(Direction:=WdCollapseDirection.wdCollapseEnd)    '完成後往下位移一段,繼續搜尋
             oSelection.MoveDown(Unit:=WdUnits.wdParagraph, Count:=1, Extend:=WdMovementType.wdExtend)
+            oSelection.Find.Execute()
         End While
         oSelection = Nothing
         GoTo ex2
@@ -302,6 +304,7 @@ Re:     On Error GoTo ex1
         Dim strFontUnderLine As String
         Dim strFontSize As String
         Dim strFontColorSize As String
+        Dim strPreFontColorSize As String = ""
         Dim fontName As String
         oSelection = oWordApplic.Selection
         oSelection.HomeKey(Unit:=WdUnits.wdStory)
@@ -336,10 +339,10 @@ Re:     On Error GoTo ex1
             strFontColor = NameColor(oSelection.Font.Color)
             strFontColorSize = fontName & strFontBold & strFontItalic & strFontUnderLine & strFontSize & strFontColor
 
-            ' This compares the whole accumulated string with the current format, so equality
-            ' holds only while a single entry is stored. With formats A, A, B, A the result grows
-            ' "A", "A", "A3B", "A3B4A", and the function returns "4A3B4A".
-            Select Case sChangeFond
+            ' This compares the previous hit's format with the current one, so only a change is
+            ' appended. With formats A, B, B, A the result grows "A", "A2B", "A2B", "A2B4A", and
+            ' the function returns "4A2B4A".
+            Select Case strPreFontColorSize
                 Case ""
                     sChangeFond = strFontColorSize
                 Case strFontColorSize
@@ -347,6 +350,7 @@ Re:     On Error GoTo ex1
                 Case Is <> strFontColorSize
                     sChangeFond = sChangeFond & iChangeFondCount.ToString & strFontColorSize
             End Select
+            strPreFontColorSize = strFontColorSize
             ' Collapsing to the end of the hit is required. Without it the next Execute would
             ' search only inside the found text and find it again forever. Here the search runs on
             ' from the insertion point to the document end.
