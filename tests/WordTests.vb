@@ -154,6 +154,71 @@ Public Class WordTests
     End Sub
 
     <Fact>
+    Public Sub ReadersReportTheTextAskedFor()
+        Dim cw As clsWordLib = Open("std.doc")
+        ' The found text's colour (red title), and the font of the text searched for.
+        Assert.Equal(6, cw.GetSelectionFindTextColor("人生"))
+        Dim more As clsWordLib = Open(Changed(Sub(r) r.Element("Section").Add(Enumerable.Range(1, 6).Select(Function(i) New XElement("Paragraph", New XElement("Run", "x"))))))
+        Assert.Equal("Arial", more.GetSelectionFindFontStyle("Item"))
+        ' The character at paragraph 3, position 1 is "I"; a "W" elsewhere (bold, 14pt) is no match.
+        Assert.Equal("I", cw.GetParagraphsCharAscW(3, 1, AscW("W")))
+        Assert.Equal("", cw.GetParagraphsCharAscWFontSize(3, 1, AscW("W")))
+        Assert.Equal("", cw.GetParagraphsCharAscWFontBold(3, 1, AscW("W")))
+        Assert.Equal("W87", cw.GetParagraphsCharAscW(2, 1, AscW("W")))
+        Assert.Equal("加粗", cw.GetParagraphsCharAscWFontBold(2, 1, AscW("W")))
+        ' Underline colour over a paragraph range, as for one paragraph.
+        Dim ul As clsWordLib = Open(Changed(Sub(r) r.Element("Section").Element("Paragraph").Element("Run").SetAttributeValue("UnderlineColor", "255")))
+        Assert.Equal(ul.getParagraphsFontUnderlineColor(1), ul.getParagraphsFontUnderlineColor(1, 1))
+        Assert.NotEqual("", ul.getParagraphsFontUnderlineColor(1, 1))
+        ' Paper sizes B4 (10) and B5 (11) in both sections.
+        For Each c In {New String() {"10", "B4"}, New String() {"11", "B5"}}
+            Dim paper As clsWordLib = Open(Changed(Sub(r) r.Descendants("PageSetup").ToList().ForEach(Sub(ps) ps.SetAttributeValue("PaperSize", c(0)))))
+            Assert.Equal(c(1), paper.getPagePaperSize())
+        Next
+        ' A table with a third column is not the merged table of the answer, though cell (1,1) agrees.
+        Dim wide As clsWordLib = Open(Changed(Sub(r)
+                                                  For Each row In r.Element("Section").Element("Table").Elements("Row")
+                                                      row.Add(New XElement("Cell", New XAttribute("Width", "50"), New XElement("Paragraph", New XElement("Run", "x"))))
+                                                  Next
+                                              End Sub))
+        Assert.False(modExamFun.Judge_WordArticle(94, wide, cw, Item(1, 0, 1, 1), False).AnsFlag)
+        Assert.False(modExamFun.Judge_WordArticle(97, wide, cw, Item(1, 0, 1, 1), False).AnsFlag)
+        Assert.True(modExamFun.Judge_WordArticle(97, Open("std.doc"), cw, Item(1, 0, 1, 1), False).AnsFlag)
+    End Sub
+
+    <Fact>
+    Public Sub FailedOpenAndSaveReachTheCaller()
+        Dim cw As clsWordLib = Open("std.doc")
+        Dim missing As String = Path.Combine(Path.GetTempPath(), "word-" & Guid.NewGuid().ToString("N") & ".doc")
+        Assert.ThrowsAny(Of Exception)(Sub() cw.OpenFile(missing))
+        Assert.ThrowsAny(Of Exception)(Sub() cw.OpenFile(missing, False, True))
+        ' The answer's folder is gone, so saving fails.
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "word-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.Copy(Path.Combine(DataDir, "std.doc"), Path.Combine(dir, "a.doc"))
+        Dim ans As clsWordLib = Open(Path.Combine(dir, "a.doc"))
+        Directory.Delete(dir, True)
+        Assert.ThrowsAny(Of Exception)(Sub() ans.save(False))
+        ' After the time is out each failure prompts again until the cap; the folder would come back at the 15th.
+        Dim prompts As Integer = 0
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim d As frmMsgDialog = Application.OpenForms.OfType(Of frmMsgDialog)().FirstOrDefault(Function(f) f.Visible)
+                               If d Is Nothing Then Return
+                               prompts += 1
+                               If prompts = 15 Then Directory.CreateDirectory(dir)
+                               d.OK_Button.PerformClick()
+                           End Sub
+        t.Start()
+        Try
+            Assert.ThrowsAny(Of Exception)(Sub() ans.save(True))
+        Finally
+            t.Stop()
+        End Try
+        Assert.Equal(9, prompts)
+    End Sub
+
+    <Fact>
     Public Sub SavedDocumentReadsBackAndOldTextIsReported()
         Dim cw As clsWordLib = Open("cand.doc")
         Dim saved As String = Path.Combine(Path.GetTempPath(), "word-" & Guid.NewGuid().ToString("N") & ".doc")

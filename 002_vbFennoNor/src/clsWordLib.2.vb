@@ -19,7 +19,7 @@ Partial Public Class clsWordLib
         MyRange.Find.Text = Findtext
         '--如果有找到  
         If MyRange.Find.Execute = True Then
-            GetSelectionFindTextColor = MyRange.Find.Font.ColorIndex
+            GetSelectionFindTextColor = MyRange.Font.ColorIndex
         End If
         Exit Function
 
@@ -33,10 +33,9 @@ Err_Trap:
         '--找第一段落至第10段落
         oRange = oDocument.Range(oDocument.Paragraphs(1).Range.Start, oDocument.Paragraphs(pEnd).Range.End)
         '--設定搜尋物件及內容 
-        oRange.WholeStory()
         oRange.Find.ClearFormatting()
         oRange.Find.Forward = True
-        oRange.Find.Text = "人生"
+        oRange.Find.Text = Findtext
         oRange.Find.Execute()
         ' When Execute succeeds it moves oRange onto the match, so Font.Name is read from the
         ' matched text.
@@ -57,16 +56,15 @@ Err_Trap:
         GetParagraphsCharAscW = ""
         '--取得選段落範圍 
         oRange = oDocument.Range(oDocument.Paragraphs(p).Range.Characters(cIndex).Start, oDocument.Paragraphs(p).Range.Characters(cIndex).End)
-        ' The text is captured before Execute, because a successful find can move oRange to
-        ' another match.
+        ' The text is captured before Execute, because a successful find moves oRange onto
+        ' the match.
         GetParagraphsCharAscW = oRange.Text
         oRange.Find.ClearFormatting()
         With oRange.Find
             .Text = ChrW(TextchrW)
             .Forward = True
-            ' With wdFindContinue the search may wrap beyond the one-character range, which is why
-            ' the result is checked for length 1 below.
-            .Wrap = WdFindWrap.wdFindContinue
+            ' With wdFindStop the search stays within the one-character range.
+            .Wrap = WdFindWrap.wdFindStop
             .Format = False
             .MatchCase = False
             .MatchWholeWord = False
@@ -100,7 +98,7 @@ Err_Trap:
         With oRange.Find
             .Text = ChrW(TextchrW)
             .Forward = True
-            .Wrap = WdFindWrap.wdFindContinue
+            .Wrap = WdFindWrap.wdFindStop
             .Format = False
             .MatchCase = False
             .MatchWholeWord = False
@@ -132,7 +130,7 @@ Err_Trap:
         With oRange.Find
             .Text = ChrW(TextchrW)
             .Forward = True
-            .Wrap = WdFindWrap.wdFindContinue
+            .Wrap = WdFindWrap.wdFindStop
             .Format = False
             .MatchCase = False
             .MatchWholeWord = False
@@ -353,12 +351,14 @@ Err_Trap:
     Public Function getParagraphsShadingTexture(ByVal p As Integer) As String
         On Error GoTo Err_Trap
 
-        ' Only positive values, the percentage textures, are formatted. Zero and every negative
-        ' value report "清除".
+        ' Only positive values, the percentage textures, are formatted. Negative values, the
+        ' patterned textures, are reported as their number, and zero reports "清除".
         If oDocument.Paragraphs(p).Shading.Texture > 0 Then
             ' Texture values are in tenths of a percent. wdTexture10Percent (100) becomes 0.1 and
             ' formats as "10%", and wdTexture5Percent (50) gives "05%".
             getParagraphsShadingTexture = Format(oDocument.Paragraphs(p).Shading.Texture / 1000, "00%").ToString
+        ElseIf oDocument.Paragraphs(p).Shading.Texture < 0 Then
+            getParagraphsShadingTexture = oDocument.Paragraphs(p).Shading.Texture.ToString
         Else
             getParagraphsShadingTexture = "清除"
         End If

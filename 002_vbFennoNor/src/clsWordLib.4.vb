@@ -255,7 +255,7 @@ ErrTrap:
         If pEnd = 0 Then pEnd = oDocument.Paragraphs.Count
         oRange = oDocument.Range(oDocument.Paragraphs(p).Range.Start, oDocument.Paragraphs(pEnd).Range.End)
         oRange.Select()
-        Return NameUnderLine(oRange.Font.UnderlineColor)
+        Return NameWdColor(oRange.Font.UnderlineColor)
 ErrTrap:
         Return ""
     End Function

@@ -528,10 +528,10 @@ ErrorHandler:
             If OtherTabStopsPosition = "" Then
                 OtherTabStopsPosition = tmpTabStopsPosition
             Else
-                If Not OtherTabStopsPosition = tmpTabStopsPosition Then
-                    ' Values are merged against the whole joined string, not just the last value,
-                    ' so duplicates are dropped only while every earlier paragraph agreed. For A,
-                    ' A, B, B this gives "A\B\B", and an empty value after "A" gives "A\".
+                If Not Mid(OtherTabStopsPosition, InStrRev(OtherTabStopsPosition, "\") + 1) = tmpTabStopsPosition Then
+                    ' Each value is merged against the last value joined, so a repeat of the
+                    ' paragraph before is dropped. For A, A, B, B this gives "A\B", and an empty
+                    ' value after "A" gives "A\".
                     OtherTabStopsPosition = OtherTabStopsPosition & "\" & tmpTabStopsPosition
                 Else
                     '不做任何處理
@@ -561,13 +561,12 @@ ErrorHandler:
         If i >= p2 Then p2 = i
 
         While i <= p2
-            ' The same merging rule as the tab stop positions applies, so "A\B\B" can occur here
-            ' too.
+            ' The same merging rule as the tab stop positions applies.
             tmpTabStopsAlignment = getParagraphFormatTabStopsAlignment(i)
             If OtherTabStopsAlignment = "" Then
                 OtherTabStopsAlignment = tmpTabStopsAlignment
             Else
-                If Not OtherTabStopsAlignment = tmpTabStopsAlignment Then
+                If Not Mid(OtherTabStopsAlignment, InStrRev(OtherTabStopsAlignment, "\") + 1) = tmpTabStopsAlignment Then
                     OtherTabStopsAlignment = OtherTabStopsAlignment & "\" & tmpTabStopsAlignment
                 Else
                     '不做任何處理
@@ -600,7 +599,7 @@ ErrorHandler:
             If OtherTabStopsLeader = "" Then
                 OtherTabStopsLeader = tmpTabStopsLeader
             Else
-                If Not OtherTabStopsLeader = tmpTabStopsLeader Then
+                If Not Mid(OtherTabStopsLeader, InStrRev(OtherTabStopsLeader, "\") + 1) = tmpTabStopsLeader Then
                     OtherTabStopsLeader = OtherTabStopsLeader & "\" & tmpTabStopsLeader
                 Else
                     '不做任何處理

@@ -37,8 +37,7 @@ Partial Public Class clsWordLib
     End Sub
 
     Public Sub OpenFile(ByVal FileName As String)
-        ' Any failure jumps to the empty trap, so oDocument keeps its previous value and the
-        ' caller is not told.
+        ' Any failure jumps to the trap, which raises it to the caller.
         On Error GoTo errTrap
         Dim Ref As Object = System.Reflection.Missing.Value
         Dim myFileName As String = FileName
@@ -48,7 +47,9 @@ Partial Public Class clsWordLib
         ' name, ReadOnly and Visible are set.
         oDocument = oWordApplic.Documents.Open(myFileName, Ref, myReadOnly, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, myVisible, Ref, Ref, Ref, Ref)
         oDocument.Activate()
+        Exit Sub
 errTrap:
+        Throw Err.GetException()
 
     End Sub
 
@@ -70,7 +71,9 @@ errTrap:
         Dim myFileName As String = FileName
         oDocument = oWordApplic.Documents.Open(myFileName, Ref, isReadOnly, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, isVisible, Ref, Ref, Ref, Ref)
         oDocument.Activate()
+        Exit Sub
 errTrap:
+        Throw Err.GetException()
     End Sub
 
 
@@ -90,8 +93,9 @@ errTrap:
         Dim flagStr As String = ""
         Dim hit As Long = 1
         Dim myErrMsg As String = ""
-        ' The loop only ends once saveFlag is True. That happens when the save succeeds, when the
-        ' timeout flag is off, or when showDialogFlag reports the RPC failure.
+        ' The loop only ends once saveFlag is True. That happens when the save succeeds or when
+        ' showDialogFlag reports the RPC failure. Any other failure is raised to the caller: at once
+        ' when the timeout flag is off, after the tenth prompt when it is on.
         Do While saveFlag = False
             Try
                 oDocument.Save()
@@ -103,12 +107,12 @@ errTrap:
                     ' the prompts and is shown in the dialog title.
                     saveFlag = showDialogFlag(hit, myErrMsg)
                     hit = hit + 1
-                    If hit >= 10 Then
+                    If hit >= 10 And saveFlag = False Then
+                        Throw
                     End If
                 Else
-                    ' Without the timeout flag, a failed save ends the loop without saving and
-                    ' without reporting the error.
-                    saveFlag = True
+                    ' Without the timeout flag, a failed save is raised to the caller.
+                    Throw
                 End If
             Finally
 
@@ -143,7 +147,9 @@ errTrap:
         Dim Ref As Object = System.Reflection.Missing.Value
         Dim myFileName As String = FileName
         oDocument.SaveAs(myFileName, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref)
+        Exit Sub
 errTrap:
+        Throw Err.GetException()
 
     End Sub
 
@@ -152,7 +158,9 @@ errTrap:
         Dim Ref As Object = System.Reflection.Missing.Value
         Dim myFileName As String = FileName
         oDocument.SaveAs(myFileName, Ref, Ref, wdpassword, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref, Ref)
+        Exit Sub
 errTrap:
+        Throw Err.GetException()
 
     End Sub
 
@@ -349,9 +357,9 @@ errTrap:
             Case Word.WdPaperSize.wdPaperA5
                 sName = "A5"
             Case Word.WdPaperSize.wdPaperB4
-                sName = "B5"
+                sName = "B4"
             Case Word.WdPaperSize.wdPaperB5
-                sName = "A4"
+                sName = "B5"
             Case Word.WdPaperSize.wdPaperCSheet
                 sName = "CSheet"
             Case Word.WdPaperSize.wdPaperDSheet

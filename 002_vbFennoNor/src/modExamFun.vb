@@ -1160,7 +1160,7 @@ L1:
                     row1 = cw.getTableRowsCount(t)
                     row2 = cw2.getTableRowsCount(t)
                 End If
-                If row1 = row2 Then
+                If col1 = col2 And row1 = row2 Then
                     JudgeTableCellsMerge.Anstest = "表單儲存格已合併"
                     JudgeTableCellsMerge.Anstest2 = "表單儲存格已合併"
                 End If
@@ -1207,7 +1207,7 @@ L0:
                     row1 = cw.getTableRowsCount(t)
                     row2 = cw2.getTableRowsCount(t)
                 End If
-                If row1 = row2 Then
+                If col1 = col2 And row1 = row2 Then
                     MyString1 = cw.getTableCellText(t, row, col)
                     MyString2 = cw2.getTableCellText(t, row, col)
                     If MyString1 = MyString2 Then
