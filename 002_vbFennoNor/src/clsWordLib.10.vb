@@ -242,7 +242,6 @@ getTableRowsFormatHeight_Err:
         If p > oDocument.Tables.Count Then Return ""
         If p >= 1 And p <= oDocument.Tables.Count Then
             MsgBox(CStr(oDocument.Tables(p).Style))
-            Stop
         End If
         Return ""
 
@@ -727,8 +726,8 @@ getTableRowBordersColor_Err:
         max = oDocument.Tables(p).Columns.Count
         While (i <= max)
             ' Index 2 is the bottom border in the mapping of getTableCellBordersColor. Each cell's
-            ' style, width and colour are joined into one string, and the first non-empty one is
-            ' kept as the result.
+            ' style, width and colour are joined into one string; the first non-empty one is the
+            ' result, and a later cell that differs from it returns "框線格式不一致".
             back = getTableCellBordersLineStyle(p, trow, i, 2)
             t1 = getTableCellBordersLineWidth(p, trow, i, 2)
             temp = getTableCellBordersColor(p, trow, i, 2)
@@ -737,6 +736,7 @@ getTableRowBordersColor_Err:
                 lastvalue = target
             Else
                 If lastvalue <> target Then
+                    Return "框線格式不一致"
                 End If
             End If
             i = i + 1
@@ -864,13 +864,13 @@ z_GetParagaphsTextColumnsLineBetween_Err:
             Case Word.WdSectionStart.wdSectionContinuous
                 Value = "接續本頁"
             Case Word.WdSectionStart.wdSectionEvenPage
-                Value = "自下奇數頁起"
+                Value = "自下偶數頁起"
             Case Word.WdSectionStart.wdSectionNewColumn
                 Value = "新欄"
             Case Word.WdSectionStart.wdSectionNewPage
                 Value = "下一頁"
             Case Word.WdSectionStart.wdSectionOddPage
-                Value = "自下偶數頁起"
+                Value = "自下奇數頁起"
 
         End Select
         Return Value
@@ -906,7 +906,7 @@ GetSectionText_Err:
         On Error GoTo GetSectionTextColumnsAndLineBetween_Err
         oSection = oDocument.Sections(iSection)
         x = oSection.PageSetup.TextColumns.Count
-        Return x.ToString + "欄" & IIf(oSection.PageSetup.TextColumns.LineBetween = True, "均寬等距", "不等距")
+        Return x.ToString + "欄" & IIf(oSection.PageSetup.TextColumns.LineBetween = True, "有分欄線", "無分欄線")
 
 
 GetSectionTextColumnsAndLineBetween_Err:

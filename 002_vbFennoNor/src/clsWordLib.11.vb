@@ -220,7 +220,7 @@ ErrorHandler:
     End Function
     Public Function getShapesLinkFormatSourceName(ByVal p As Integer) As String
         On Error GoTo ErrorHandler
-        If p > oDocument.Shapes.Count Then
+        If p > oDocument.InlineShapes.Count Then
             Return ""
         End If
         '20130602 Shape源檔名
@@ -583,9 +583,8 @@ ErrorHandler:
     Public Function GetMainMergeCount() As String
         On Error GoTo ErrorHandler
 
-        ' Fields.Count counts every field in the main text, not just merge fields, so page numbers
-        ' or dates raise the figure.
-        Dim myCount As Integer = oDocument.Fields.Count
+        ' Only the mail merge fields are counted, so page numbers or dates do not raise the figure.
+        Dim myCount As Integer = oDocument.MailMerge.Fields.Count
         Return myCount.ToString
 
 ErrorHandler:
@@ -598,9 +597,8 @@ ErrorHandler:
 
         On Error GoTo ErrorHandler
 
-        ' CObj makes the call late-bound, so the member is resolved only at run time, and any
-        ' failure there returns "".
-        Return CObj(oDocument).MainDocumentType.ToString
+        ' The main document type belongs to the document's MailMerge object; any failure returns "".
+        Return oDocument.MailMerge.MainDocumentType.ToString
 ErrorHandler:
         Return ""
 
@@ -686,13 +684,13 @@ ErrorHandler:
         Select Case VerticalIndex
             ' Codes outside 0 to 3 return "".
             Case 0
-                myName = "靠右"
+                myName = "靠左"
             Case 1
                 myName = "置中"
             Case 2
                 myName = "分散"
             Case 3
-                myName = "靠左"
+                myName = "靠右"
         End Select
         Return myName
     End Function
@@ -717,7 +715,8 @@ ErrorHandler:
 
 
     ''' <summary>
-    ''' The result depends on p alone. 4 and 5 share a label, and any code not listed returns "".
+    ''' The result depends on p alone. Any code not listed returns "".
+    ''' wdWrapFront and wdWrapNone are both 3 (in front of text).
     ''' </summary>
     Public Function NameWrapFormatType(ByVal p As Integer, ByVal myOrder As Integer) As String
         'Shape.WrapFormat.Type
@@ -741,13 +740,13 @@ ErrorHandler:
             Case 7
                 wrapType = "與文字排列"
             Case 3
-                wrapType = "文字在後"
+                wrapType = "文字在前"
             Case 2
                 wrapType = "穿透"
             Case 4
                 wrapType = "上及下"
             Case 5
-                wrapType = "上及下"
+                wrapType = "文字在後"
 
         End Select
 
@@ -869,6 +868,8 @@ ErrorHandler:
         'https://msdn.microsoft.com/zh-tw/library/ms146703(v=office.16).aspx
         Select Case colorIndex
             Case -16777216 'wdColorAutomatic
+                colorName = "自動"
+            Case 0 'wdColorBlack
                 colorName = "黑色"
             Case 128 'wdColorDarkRed
                 colorName = "深紅色"
@@ -1157,17 +1158,17 @@ ErrorHandler:
         Select Case LeaderIndex
             Case 2 '2線
                 myValue = "2號線"
-            Case 1 '無
-                myValue = "無"
+            Case 1 'wdTabLeaderDots
+                myValue = "1號線"
             Case 4
                 myValue = "4號線"
             Case 3
                 myValue = "3號線"
             Case 5
                 myValue = "5號線"
-            ' 0 and unlisted codes both return "", so the two cannot be told apart.
-            Case 0
-                myValue = ""
+            ' Unlisted codes return "".
+            Case 0 'wdTabLeaderSpaces
+                myValue = "無"
         End Select
         Return myValue
     End Function
@@ -1238,7 +1239,7 @@ ErrorHandler:
         'wdColorWhite 白色
         'wdColorYellow ' - 255黃 0藍225
         Select Case mycolorIndex
-            ' Automatic returns "" here but 黑色 in NameColor, and some codes get different labels
+            ' Automatic returns "" here but 自動 in NameColor, and some codes get different labels
             ' in the two tables (16776960 is 綠松石 here and 藍色 there). An expected answer must come
             ' from the same function that names the value being checked.
             Case -16777216 'wdColorAutomatic
@@ -1317,7 +1318,7 @@ ErrorHandler:
             Case 32768 '綠
                 myValue = "綠色"
             Case 10040115 '藍靛色,
-                myValue = "靛藍色,"
+                myValue = "靛藍色"
             Case 16751052 '淡紫色
                 myValue = "淡紫色"
             Case 16737843 '淺藍
@@ -1372,10 +1373,10 @@ ErrorHandler:
     Public Function SelectionDePage1(ByVal NoPage As Integer) As String
         Dim NbPages As Long = 0 'Stockage du nombre de pages de mon document
         Dim page As Integer
-        page = 2
+        page = NoPage
         NbPages = Me.GetDocumentTotalPage()
-        ' With fewer than two pages the result is "". Otherwise a message box shows the text of
-        ' the second section, and Nothing is returned.
+        ' A page past the last one gives "". Otherwise a message box shows the text of the
+        ' section that holds the start of the page, and Nothing is returned.
         If page > NbPages Then
             Return ""
         End If
@@ -1385,7 +1386,7 @@ ErrorHandler:
         Dim pageRange As Range
         pageRange = oDocument.GoTo(WdGoToItem.wdGoToPage, WdGoToDirection.wdGoToAbsolute, page)
 
-        secPageOne = pageRange.Sections(2)
+        secPageOne = pageRange.Sections(1)
         MsgBox(secPageOne.Range.Text)
         Return Nothing
     End Function
@@ -1402,15 +1403,15 @@ ErrorHandler:
 
 
         Dim myRange As Word.Range = oDocument.Content
-        MsgBox(myRange.GoTo(WdGoToItem.wdGoToPage, WdGoToDirection.wdGoToNext, , NoPage).Text.ToString)
+        myRange.Start = myRange.GoTo(WdGoToItem.wdGoToPage, WdGoToDirection.wdGoToAbsolute, NoPage).Start
 
         If NoPage < NbPages Then
-            myRange.GoTo(WdGoToItem.wdGoToPage, WdGoToDirection.wdGoToNext, , NoPage + 1)
+            myRange.End = myRange.GoTo(WdGoToItem.wdGoToPage, WdGoToDirection.wdGoToAbsolute, NoPage + 1).Start
         End If
 
-        myRange = Nothing
+        MsgBox(myRange.Text)
 
-        MsgBox(oDocument.Content.Text)
+        myRange = Nothing
 
     End Sub
 
@@ -1458,15 +1459,13 @@ ErrorHandler:
 
         On Error GoTo ErrorHandler
 
-        Dim textValue As String = ""
+        Dim textValue As String = ChrW(TextchrW)
         Dim flagFound As Boolean = False
         oRange = oDocument.Paragraphs(p).Range.Characters(cIndex)
         ' Collapse with no argument keeps only the start point, so the search begins just before
         ' character cIndex.
         oRange.Collapse()
         MsgBox(oRange.Text)
-        ' Stop breaks into the debugger, so this method only suits interactive runs.
-        Stop
         oRange.Find.ClearFormatting()
 
         With oRange.Find

@@ -23,10 +23,11 @@ Partial Public Class clsWordLib
                                       Wrap:=Word.WdFindWrap.wdFindStop, ReplaceWith:="", Replace:=Word.WdReplace.wdReplaceNone)
             Count = Count + 1
 
-            ' Collapsing past the hit before extending one paragraph down makes the next Execute
-            ' start after the last hit, so the same text is never counted twice.
+            ' Collapsing past the hit before extending to the end of the document makes the next
+            ' Execute start after the last hit, so the same text is never counted twice and later
+            ' paragraphs are searched too.
             WordSel.Collapse(Direction:=Word.WdCollapseDirection.wdCollapseEnd)
-            WordSel.MoveDown(Unit:=WdUnits.wdParagraph, Count:=1, Extend:=WdMovementType.wdExtend)
+            WordSel.End = oDocument.Content.End
         Loop
         ' The count and the search text are joined with no separator: three hits of "ab" give
         ' "3ab".
@@ -188,6 +189,7 @@ L0:
             col2 = col1
         End If
         '**************** End
+        j = col1  '起始列
         If (col1 > RangeColValue) Or (row1 > RangeRowsValue) Then Return "排列不符"
         Do While j <= col2 '**列的某一列
             For i = row1 To row2
@@ -290,6 +292,7 @@ L0:
             col2 = col1
         End If
         '**************** End
+        j = col1  '起始列
         If (col1 > RangeColValue) Or (row1 > RangeRowsValue) Then Return "排列不符"
         Do While j <= col2 '**列的某一列
             For i = row1 To row2
@@ -370,6 +373,7 @@ L0:
             col2 = col1
         End If
         '**************** End
+        j = col1  '起始列
         If (col1 > RangeColValue) Or (row1 > RangeRowsValue) Then Return "字型不符"
         Do While j <= col2 '**列的某一列
             For i = row1 To row2
@@ -427,6 +431,7 @@ L0:
             col2 = col1
         End If
         '**************** End
+        j = col1  '起始列
         If (col1 > RangeColValue) Or (row1 > RangeRowsValue) Then Return "字體加粗不符"
         Do While j <= col2 '**列的某一列
             For i = row1 To row2
@@ -508,6 +513,7 @@ L0:
             col2 = col1
         End If
         '**************** End
+        j = col1  '起始列
         If (col1 > RangeColValue) Or (row1 > RangeRowsValue) Then Return "字體大小不符"
         Do While j <= col2 '**列的某一列
             For i = row1 To row2
@@ -569,6 +575,7 @@ L0:
             col2 = col1
         End If
         '**************** End
+        j = col1  '起始列
         If (col1 > RangeColValue) Or (row1 > RangeRowsValue) Then Return "顏色不符"
         Do While j <= col2 '**列的某一列
             For i = row1 To row2
@@ -651,6 +658,7 @@ L0:
             col2 = col1
         End If
         '**************** End
+        j = col1  '起始列
         If (col1 > RangeColValue) Or (row1 > RangeRowsValue) Then Return "顏色不符"
         Do While j <= col2 '**列的某一列
             For i = row1 To row2
@@ -705,6 +713,7 @@ L0:
             col2 = col1
         End If
         '**************** End
+        j = col1  '起始列
         If (col1 > RangeColValue) Or (row1 > RangeRowsValue) Then Return "欄列位不符"
         Do While j <= col2 '**列的某一列
             For i = row1 To row2
@@ -758,6 +767,7 @@ L0:
             col2 = col1
         End If
         '**************** End
+        j = col1  '起始列
         If (col1 > RangeColValue) Or (row1 > RangeRowsValue) Then Return "書寫方向不符"
         Do While j <= col2 '**列的某一列
             For i = row1 To row2

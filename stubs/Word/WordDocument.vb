@@ -257,12 +257,6 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
-        Public ReadOnly Property MainDocumentType As WdMailMergeMainDocType
-            Get
-                Return MailMerge.MainDocumentType
-            End Get
-        End Property
-
         ''' <summary>Positions where pages start: the story start, each paragraph with PageBreakBefore and each section that does not start continuously.</summary>
         Friend Function PageStarts() As List(Of Integer)
             Dim l As New List(Of Integer) From {0}
