@@ -66,10 +66,10 @@ Public Class WordTests
             New Object() {141, Item(3, 3), False, True, "點1", "點1"},
             New Object() {269, Item(2, 0, findText2:="Office"), False, True, "藍色", "藍色"},
             New Object() {271, Item(2, 0, findText2:="Office"), False, True, "藍色斜體", "藍色斜體"},
-            New Object() {117, Item(0, 0, findText2:="Word"), False, False, "紅色", "黑色"},
+            New Object() {117, Item(0, 0, findText2:="Word"), False, False, "紅色", "自動"},
             New Object() {119, Item(0, 0, findText2:="Word"), False, False, "正常", "加粗"},
             New Object() {291, Item(2, 2, findText:="舊字", findText2:="練習"), False, True, "1筆", "1筆"},
-            New Object() {37, Item(1, 0), False, False, "1欄均寬等距", "2欄均寬等距"},
+            New Object() {37, Item(1, 0), False, False, "1欄有分欄線", "2欄有分欄線"},
             New Object() {40, Item(1, 0), False, True, "0.75cm", "0.75cm"},
             New Object() {152, Item(0, 0), False, True, "20pt", "20pt"},
             New Object() {266, Item(2, 0), False, True, "接續本頁", "接續本頁"},
@@ -83,7 +83,7 @@ Public Class WordTests
             New Object() {86, Item(1, 0, 1, 1, 1, 2), False, True, "黃色", "黃色"},
             New Object() {92, Item(1, 0, 0, 1, 0, 2), False, True, "第1欄3.00cm第2欄4.00cm", "第1欄3.00cm第2欄4.00cm"},
             New Object() {257, Item(1, 0), False, True, "單線0.5pt紅色", "單線0.5pt紅色"},
-            New Object() {101, Item(0, 0), False, True, "2wdFormLetters", "2wdFormLetters"},
+            New Object() {101, Item(0, 0), False, True, "1wdFormLetters", "1wdFormLetters"},
             New Object() {33, Shape("Picture 2"), True, True, "msoPicture", "msoPicture"},
             New Object() {44, Shape("Text Box 1"), True, False, "圖比例不符", "5.00cm2.00cm"},
             New Object() {45, Shape("Picture 2"), True, False, "黑白", "灰階"},
@@ -139,17 +139,62 @@ Public Class WordTests
     End Sub
 
     <Fact>
+    Public Sub TablesSectionsAndSearchesReadEveryPart()
+        Dim cw2 As clsWordLib = Open("std.doc")
+        ' Both column bounds 0 cover every column from the first.
+        Assert.Equal("加粗", cw2.getTableCellFontBold(1, 1, 0, 0, 0))
+        Assert.Equal("自動", cw2.getTableCellFontColor(1, 0, 0, 0, 0))
+        Assert.Equal("橫向", cw2.getTableCellOrientation(1, 0, 0, 0, 0))
+        Assert.Equal("置中", cw2.getTableCellVerticalAlignment(1, 0, 0, 0, 0))
+        ' "第二" is in paragraph 2 and again in paragraph 5.
+        Assert.Equal("2第二", cw2.Demo_GetParagraphsFindText(2, "第二"))
+        Dim even As clsWordLib = Open(Changed(Sub(r) r.Elements("Section")(1).Element("PageSetup").SetAttributeValue("SectionStart", "3")))
+        Assert.Equal("自下偶數頁起", even.GetSectionStart(2))
+        Dim noLine As clsWordLib = Open(Changed(Sub(r) r.Element("Section").Element("PageSetup").Element("TextColumns").SetAttributeValue("LineBetween", "0")))
+        Assert.Equal("2欄無分欄線", noLine.GetSectionTextColumnsAndLineBetween(1))
+        ' A red bottom border on the first cell of row 1 only.
+        Dim bottom As clsWordLib = Open(Changed(Sub(r) r.Element("Section").Element("Table").Element("Row").Element("Cell").Add(
+                                                    XElement.Parse("<Borders><Border Type=""-3"" LineStyle=""1"" LineWidth=""12"" Color=""255""/></Borders>"))))
+        Assert.Equal("框線格式不一致", bottom.getTableCellBordersBottomLineStyleAll(1, 1))
+    End Sub
+
+    <Fact>
+    Public Sub NamesShapesAndPagesFollowWord()
+        Dim cw2 As clsWordLib = Open("std.doc")
+        Assert.Equal("靠左", cw2.NameAlignVertical(0))
+        Assert.Equal("靠右", cw2.NameAlignVertical(3))
+        Assert.Equal("文字在前", cw2.NameWrapFormatType(3, 0))
+        Assert.Equal("1號線", cw2.NameTabLeader(1))
+        Assert.Equal("無", cw2.NameTabLeader(0))
+        Assert.Equal("黑色", cw2.NameColor(0))
+        Assert.Equal("wdFormLetters", cw2.GetMainMergeMainDocumentType())
+        ' A linked inline picture in a document without floating shapes.
+        Assert.Equal("photo.jpg", Open(Changed(Sub(r) r.Elements("Shape").Remove())).getShapesLinkFormatSourceName(1))
+        ' Page 3 of a two-page document gives ""; page 1 shows its section, page 2 only its own text.
+        Assert.Equal("", cw2.SelectionDePage1(3))
+        Dim found As Boolean
+        Ui.Run(Sub()
+                   cw2.SelectionDePage1(1)
+                   cw2.SelectionDePage(2)
+                   found = cw2.TestGetContentFindTextChrW(AscW("練"c), 2, 1)
+               End Sub, Ui.Answer(), Ui.Answer(), Ui.Answer(), Ui.Answer())
+        Assert.StartsWith("人生的旅程" & vbCr, Ui.Messages(0))
+        Assert.Equal("第二頁從這裡開始。之後還有一句。" & vbCr & "{ MERGEFIELD 姓名 } 您好" & vbCr, Ui.Messages(1))
+        Assert.True(found)
+    End Sub
+
+    <Fact>
     Public Sub NamesOfWordValues()
         Dim cw As New clsWordLib(False)
         Assert.Equal("排列不一致", cw.NameAlignment(9999999))
         Assert.Equal("分散", cw.NameAlignment(4))
         Assert.Equal(" 2線", cw.NameUnderLine(2))
         Assert.Equal("-", cw.NameUnderLine(9999999))
-        Assert.Equal("黑色", cw.NameColor(-16777216))
+        Assert.Equal("自動", cw.NameColor(-16777216))
         Assert.Equal("", cw.NameWdColor(-16777216))
         Assert.Equal("自訂", cw.NameColorIndex(-1))
         Assert.Equal("固定行高", cw.NameLineSpacingRule(4))
-        Assert.Equal("上及下", cw.NameWrapFormatType(5, 0))
+        Assert.Equal("文字在後", cw.NameWrapFormatType(5, 0))
         Assert.Equal("灰階", cw.NamePictureFormatColorType(2))
     End Sub
 
