@@ -131,9 +131,9 @@ Public Class WordTests
         ' The second "x" of paragraph 9 with ten characters after it; a third one is not there.
         Assert.Equal("xq 01234567", cw.GetParagraphsFindCharAscW(9, 2, AscW("x"c)))
         Assert.Equal("字元不符", cw.GetParagraphsFindCharAscW(9, 3, AscW("x"c)))
-        Assert.Equal("12014pt斜體加粗黑色", cw.GetParagraphsFindCharAscWSizeColorItalicBold(9, 2, AscW("x"c)))
+        Assert.Equal("12014pt斜體加粗自動", cw.GetParagraphsFindCharAscWSizeColorItalicBold(9, 2, AscW("x"c)))
         ' Formats A, B, B: one change, at the second hit.
-        Assert.Equal("3Times New Roman" & cw.NameUnderLine(1) & "12pt黑色2Times New Roman" & cw.NameUnderLine(2) & "12pt黑色",
+        Assert.Equal("3Times New Roman" & cw.NameUnderLine(1) & "12pt自動2Times New Roman" & cw.NameUnderLine(2) & "12pt自動",
                      cw.GetParagraphsFindAllFontProperty("zk"))
         ' With the cursor left in paragraph 2, the underline colour check still reads the later matches.
         cw.GetParagraphsFindFontColor(2, "Office")
