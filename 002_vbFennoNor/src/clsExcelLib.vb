@@ -107,20 +107,25 @@ Public Class clsExcelLib
     ''' Any failure, such as a bad path, raises to the caller.
     ''' </summary>
     Public Sub SaveAs(ByVal FileName As String) '存檔
+        On Error GoTo L0
         Dim Missing As Object = Type.Missing
         xlsWorkBook.SaveAs(FileName)
+        Exit Sub
 L0:
+        Throw Err.GetException()
     End Sub
     ''' <summary>
     ''' As with the other SaveAs, any failure raises to the caller.
     ''' </summary>
     Sub SaveAs(ByVal FileName As String, ByVal passWord As String)
+        On Error GoTo L0
         Dim Missing As Object = Type.Missing
         Dim fileNameLocal As String
         fileNameLocal = FileName
         xlsWorkBook.SaveAs(fileNameLocal, , passWord)
         Exit Sub
 L0:
+        Throw Err.GetException()
     End Sub
 
     ''' <summary>
