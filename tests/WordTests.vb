@@ -282,22 +282,13 @@ Public Class WordTests
         Dim ans As clsWordLib = Open(Path.Combine(dir, "a.doc"))
         Directory.Delete(dir, True)
         Assert.ThrowsAny(Of Exception)(Sub() ans.save(False))
-        ' After the time is out each failure prompts again until the cap; the folder would come back at the 15th.
+        ' After the time is out each failure prompts again until the cap; a tenth prompt would be a stuck window.
         Dim prompts As Integer = 0
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim d As frmMsgDialog = Application.OpenForms.OfType(Of frmMsgDialog)().FirstOrDefault(Function(f) f.Visible)
-                               If d Is Nothing Then Return
-                               prompts += 1
-                               If prompts = 15 Then Directory.CreateDirectory(dir)
-                               d.OK_Button.PerformClick()
-                           End Sub
-        t.Start()
-        Try
-            Assert.ThrowsAny(Of Exception)(Sub() ans.save(True))
-        Finally
-            t.Stop()
-        End Try
+        Ui.Run(Sub() Assert.ThrowsAny(Of Exception)(Sub() ans.save(True)),
+               Enumerable.Range(1, 9).Select(Function(i) OnForm(Of frmMsgDialog)(Sub(d)
+                                                                                     prompts += 1
+                                                                                     d.OK_Button.PerformClick()
+                                                                                 End Sub)).ToArray())
         Assert.Equal(9, prompts)
     End Sub
 
