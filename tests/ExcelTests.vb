@@ -111,4 +111,22 @@ Public Class ExcelTests
         Assert.Equal("True|18pt|18pt", Judge("167|2|0|0|0|0|0|"))
         Assert.Equal("False|12.5pt|12pt", Judge("167|3|0|0|0|0|0|"))
     End Sub
+
+    <Fact>
+    Public Sub SaveAfterTheTimeIsOutStopsPromptingAtTheCap()
+        ' The answer's folder is gone, so saving fails; a tenth prompt would be a stuck window.
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "excel-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "excel", "std.xls"), IO.Path.Combine(dir, "a.xls"))
+        Dim book As New clsExcelLib(False)
+        book.OpenFile(IO.Path.Combine(dir, "a.xls"), False, False)
+        IO.Directory.Delete(dir, True)
+        Dim prompts As Integer = 0
+        Ui.Run(Sub() Assert.ThrowsAny(Of Exception)(Sub() book.Save(True)),
+               Enumerable.Range(1, 9).Select(Function(i) OnForm(Of frmMsgDialog)(Sub(d)
+                                                                                     prompts += 1
+                                                                                     d.OK_Button.PerformClick()
+                                                                                 End Sub)).ToArray())
+        Assert.Equal(9, prompts)
+    End Sub
 End Class

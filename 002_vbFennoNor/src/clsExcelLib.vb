@@ -131,7 +131,7 @@ L0:
     ''' <summary>
     ''' Saves in place and loops until the save counts as done. When fennoNortimeOutFlag is False,
     ''' any exception raises to the caller. When True, each failure shows a modal prompt and the
-    ''' save is retried after the prompt closes, with no limit on the number of retries.
+    ''' save is retried after the prompt closes; after the ninth prompt the failure raises too.
     ''' </summary>
     Sub Save(ByVal fennoNortimeOutFlag As Boolean)
         Dim saveFlag As Boolean = False
@@ -145,9 +145,10 @@ L0:
                 myErrDescription = myERR.Message
                 If fennoNortimeOutFlag Then     '檢測測驗時間有無結束
                     saveFlag = showDialogFlag(enterCount, myErrDescription)
-                    ' enterCount only numbers the prompt title; it never ends the loop.
+                    ' enterCount numbers the prompt title and caps the retries.
                     enterCount = enterCount + 1
-                    If enterCount >= 10 Then
+                    If enterCount >= 10 And saveFlag = False Then
+                        Throw
                     End If
                 Else
                     Throw
