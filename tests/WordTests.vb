@@ -202,6 +202,7 @@ Public Class WordTests
         Assert.Equal("靠左", cw2.NameAlignVertical(0))
         Assert.Equal("靠右", cw2.NameAlignVertical(3))
         Assert.Equal("文字在前", cw2.NameWrapFormatType(3, 0))
+        Assert.Equal("文字在前", Open(Changed(Sub(r) r.Element("Shape").Element("WrapFormat").SetAttributeValue("Type", 6))).getShapesWrapFormatType(1))
         Assert.Equal("1號線", cw2.NameTabLeader(1))
         Assert.Equal("無", cw2.NameTabLeader(0))
         Assert.Equal("黑色", cw2.NameColor(0))

@@ -716,7 +716,7 @@ ErrorHandler:
 
     ''' <summary>
     ''' The result depends on p alone. Any code not listed returns "".
-    ''' wdWrapFront and wdWrapNone are both 3 (in front of text).
+    ''' wdWrapNone (3) and wdWrapFront (6) both place the shape in front of text.
     ''' </summary>
     Public Function NameWrapFormatType(ByVal p As Integer, ByVal myOrder As Integer) As String
         'Shape.WrapFormat.Type
@@ -739,7 +739,7 @@ ErrorHandler:
                 wrapType = "緊密"
             Case 7
                 wrapType = "與文字排列"
-            Case 3
+            Case 3, 6
                 wrapType = "文字在前"
             Case 2
                 wrapType = "穿透"

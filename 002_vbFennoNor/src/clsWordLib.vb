@@ -95,7 +95,7 @@ errTrap:
         Dim myErrMsg As String = ""
         ' The loop only ends once saveFlag is True. That happens when the save succeeds or when
         ' showDialogFlag reports the RPC failure. Any other failure is raised to the caller: at once
-        ' when the timeout flag is off, after the tenth prompt when it is on.
+        ' when the timeout flag is off, after the ninth prompt when it is on.
         Do While saveFlag = False
             Try
                 oDocument.Save()

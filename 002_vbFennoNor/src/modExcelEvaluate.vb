@@ -665,7 +665,8 @@ L1:
                         Exit Do
                     End If
                     ' The displayed text of cell r, c is compared only when the prefixes agree;
-                    ' different text ends the scan with myF set.
+                    ' different text ends the scan with myF set, the same text accepts the cell
+                    ' (Anstest takes the cw2 formula). Different prefixes end the scan.
                     If Left(JudgeSheetCellsformulaHelf.Anstest, lenF2) = Left(JudgeSheetCellsformulaHelf.Anstest2, lenF2) Then
                         mf = cw.GetCellText(sheetIndex, r, c).ToString
                         mf2 = cw2.GetCellText(sheetIndex, r, c).ToString
@@ -674,6 +675,9 @@ L1:
                             myF = True
                             Exit Do
                         End If
+                        JudgeSheetCellsformulaHelf.Anstest = JudgeSheetCellsformulaHelf.Anstest2
+                    Else
+                        Exit Do
                     End If
 
                 End If
