@@ -6,7 +6,7 @@ Public Class clsUsual
     ''' matches. Every item must be a myList or the assignment throws.
     ''' </summary>
     Public Function comboxFindSelectindeced(ByVal cb As System.Windows.Forms.ComboBox, ByVal ID As Long) As Integer
-        Dim a As New myList
+        Dim a As myList
         Dim i
         With cb
             For i = 0 To .Items.Count - 1
@@ -65,7 +65,7 @@ Public Class clsUsual
     Public Sub boxListFilePathDESC(ByVal dtype As Integer, ByVal cb As Object)
         Dim dirs As DriveInfo()
         Dim myFlag As Boolean = False
-        Dim myList(26) As String
+        Dim driveNames(26) As String
         Dim i
         Dim I3 As Long = 0
         dirs = DriveInfo.GetDrives
@@ -84,21 +84,20 @@ Public Class clsUsual
             End Select
             If myFlag Then
                 ' Entries end with a separator, which callers join file names to.
-                myList(I3) = d.Name.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
+                driveNames(I3) = d.Name.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
                 I3 += 1
             End If
-            ' myList holds 27 names (indexes 0 to 26), so stop once it is full.
+            ' driveNames holds 27 names (indexes 0 to 26), so stop once it is full.
             If I3 = 27 Then Exit For
         Next
         cb.Items.clear
         for i=I3-1 to 0 step -1
-            cb.items.add(myList(i))
+            cb.items.add(driveNames(i))
         next
         If cb.Items.Count > 0 Then cb.SelectedIndex = 0
     End Sub
     Public Function GetUSBpath() As String
         Dim drives As DriveInfo()
-        Dim myFlag As Boolean = False
         Dim myStr As String
         Try
             myStr = ""
@@ -134,7 +133,6 @@ Public Class clsUsual
         Return ""
     End Function
     Public Function TextProcessFilter(ByVal myStr As String, Optional ByVal addFilter As String = "") As String
-        Dim mytest As String
         Dim i As Long
         Dim myFilter As String
         TextProcessFilter = myStr
@@ -142,8 +140,7 @@ Public Class clsUsual
         ' Example: "a*b$c" becomes "abc".
         myFilter = "'*$|'" & addFilter
         For i = 1 To Len(myFilter)
-            mytest = Replace(TextProcessFilter, Mid(myFilter, CInt(i), 1), "")
-            TextProcessFilter = mytest
+            TextProcessFilter = Replace(TextProcessFilter, Mid(myFilter, CInt(i), 1), "")
         Next
         ' Replace returns Nothing for an empty or Nothing input, so callers always get a string.
         If TextProcessFilter Is Nothing Then TextProcessFilter = ""
@@ -155,13 +152,11 @@ Public Class clsUsual
     ''' </summary>
     Public Function TextProcessAlphabetNumeralFlag(ByVal myStr As String) As Boolean
         Dim i, i2 As Integer
-        Dim mytest As String
         Dim ch As Integer
         TextProcessAlphabetNumeralFlag = False
         Try
             i = 1
             i2 = Len(myStr)
-            mytest = ""
             While i <= i2
                 ch = AscW(Mid(myStr, i, 1))
                 If ch >= AscW("0") AndAlso ch <= AscW("9") Then

@@ -34,7 +34,6 @@ Public Class clssqlAccess
 	Sub New(ByVal mydbfile As String)
 		' On failure the message box is shown and the error is passed on to the caller.
 		On Error GoTo L0
-		Dim myDataFileName As String = mypath & mydbfile
 
 		'設定顯示的資料庫提供者、資料來源
 		Dim SqlString As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & mydbfile & ";"
@@ -52,7 +51,6 @@ L0:
 	End Sub
 	Sub New(ByVal mydbfile As String, ByVal Password As String)
 		On Error GoTo L0
-		Dim myDataFileName As String = mypath & mydbfile
 
 		'設定顯示的資料庫提供者、資料來源
 		Dim SqlString As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & mydbfile & ";"
@@ -228,8 +226,6 @@ L0:
 	Sub DbComboBox(ByVal oQuery As String, ByVal cb As Object, Optional ByVal ListFlag As Boolean = True)
 		'為了合併db載入 combo 的工作
 		Dim myi As Integer = 0
-		Dim mystr As String = ""
-		Dim ml As New myList
 		' cb is late-bound, so any control with Items and SelectedIndex works.
 		cb.Items.Clear()
 		Dim ot As Data.DataTable = dbDataTable(oQuery)
@@ -247,8 +243,6 @@ L0:
 	Sub DbComboBoxOne(ByVal oQuery As String, ByVal cb As Object, Optional ByVal ListFlag As Boolean = True)
 		'為了合併db載入 combo 的工作   只有載入一列(使用)
 		Dim myi As Integer = 0
-		Dim mystr As String = ""
-		Dim ml As New myList
 		cb.Items.Clear()
 		Dim ot As Data.DataTable = dbDataTable(oQuery)
 		While myi < ot.Rows.Count
