@@ -199,7 +199,7 @@ Namespace Microsoft.Office.Interop.Excel
         Default Public ReadOnly Property Item(ByVal Type As XlAxisType, Optional ByVal AxisGroup As XlAxisGroup = XlAxisGroup.xlPrimary) As Axis
             Get
                 Return New Axis(chart.Elements("Axis").First(Function(x) XlNode.Conv(XlNode.AttrOf(x, "Type"), 0) = Type AndAlso
-                                                                  XlNode.Conv(XlNode.AttrOf(x, "AxisGroup"), 1) = AxisGroup))
+                                                                  XlNode.Conv(XlNode.AttrOf(x, "AxisGroup"), CInt(XlAxisGroup.xlPrimary)) = AxisGroup))
             End Get
         End Property
     End Class

@@ -566,7 +566,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public ReadOnly Property Orientation As XlPivotFieldOrientation
             Get
-                Return CType(Attr("Orientation", 0), XlPivotFieldOrientation)
+                Return CType(Attr("Orientation", CInt(XlPivotFieldOrientation.xlHidden)), XlPivotFieldOrientation)
             End Get
         End Property
 
@@ -584,13 +584,13 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public ReadOnly Property Calculation As XlPivotFieldCalculation
             Get
-                Return CType(Attr("Calculation", -4143), XlPivotFieldCalculation)
+                Return CType(Attr("Calculation", CInt(XlPivotFieldCalculation.xlNoAdditionalCalculation)), XlPivotFieldCalculation)
             End Get
         End Property
 
         Public ReadOnly Property [Function] As XlConsolidationFunction
             Get
-                Return CType(Attr("Function", -4157), XlConsolidationFunction)
+                Return CType(Attr("Function", CInt(XlConsolidationFunction.xlSum)), XlConsolidationFunction)
             End Get
         End Property
     End Class

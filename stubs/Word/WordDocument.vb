@@ -600,8 +600,7 @@ Namespace Microsoft.Office.Interop.Word
 
         Public Function ComputeStatistics(ByVal Statistic As WdStatistic) As Integer
             If Statistic = WdStatistic.wdStatisticPages Then
-                Dim starts As List(Of Integer) = Story.Doc.PageStarts()
-                Return starts.Where(Function(p) p < E).Count()
+                Return Story.Doc.PageStarts().Where(Function(p) p < E).Count()
             End If
             Throw New ArgumentException("Statistic " & CInt(Statistic) & " is not held by the stand-in.")
         End Function

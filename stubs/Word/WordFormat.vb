@@ -261,14 +261,14 @@ Namespace Microsoft.Office.Interop.Word
             typed = byType
         End Sub
 
-        Private Function Of1(ByVal owner As XElement, ByVal index As Integer) As XElement
+        Private Function BorderOf(ByVal owner As XElement, ByVal index As Integer) As XElement
             If owner Is Nothing OrElse owner.Element("Borders") Is Nothing Then Return Nothing
             Return owner.Element("Borders").Elements("Border").FirstOrDefault(Function(b) Not typed OrElse Xp.Int(Xp.Attr(b, "Type", "0")) = index)
         End Function
 
         Default Public ReadOnly Property Item(ByVal Index As Integer) As Border
             Get
-                Return New Border(owners.Select(Function(o) Of1(o, Index)).ToList())
+                Return New Border(owners.Select(Function(o) BorderOf(o, Index)).ToList())
             End Get
         End Property
 
@@ -539,8 +539,8 @@ Namespace Microsoft.Office.Interop.Word
 
         Public ReadOnly Property Range As Range
             Get
-                Dim ps As List(Of Paragraph) = Doc.Main.Paras.Where(Function(p) p.SectionIndex = idx).ToList()
-                Return New Range(Doc.Main, ps(0).Start, ps(ps.Count - 1).EndPos)
+                Dim paras As List(Of Paragraph) = Doc.Main.Paras.Where(Function(p) p.SectionIndex = idx).ToList()
+                Return New Range(Doc.Main, paras(0).Start, paras(paras.Count - 1).EndPos)
             End Get
         End Property
 
@@ -628,7 +628,7 @@ Namespace Microsoft.Office.Interop.Word
             For Each rowEl As XElement In el.Elements("Row")
                 Dim cells As New List(Of Cell)
                 For Each cellEl As XElement In rowEl.Elements("Cell")
-                    Dim c As New Cell(Me, rowEl, cellEl)
+                    Dim c As New Cell(rowEl, cellEl)
                     If Not cellEl.Elements("Paragraph").Any() Then cellEl.Add(New XElement("Paragraph"))
                     For Each p As XElement In cellEl.Elements("Paragraph")
                         Dim para As Paragraph = d.Main.Add(p, sectionIndex)
@@ -699,11 +699,9 @@ Namespace Microsoft.Office.Interop.Word
     Public Class Cell
         Friend ReadOnly E As XElement
         Private ReadOnly rowEl As XElement
-        Private ReadOnly tbl As Table
         Friend ReadOnly Paras As New List(Of Paragraph)
 
-        Friend Sub New(ByVal t As Table, ByVal r As XElement, ByVal el As XElement)
-            tbl = t
+        Friend Sub New(ByVal r As XElement, ByVal el As XElement)
             rowEl = r
             E = el
         End Sub
