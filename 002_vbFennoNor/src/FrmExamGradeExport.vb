@@ -5,7 +5,7 @@ Public Class FrmExamGradeExport
         Call LoadExamData()
         Select Case dbFileName.MoccOfficialExamIndex
             Case 1
-                ' These folder names must match the ones in btnSave_Click.
+                ' These folder names must match the ones in btnConvert_Click.
                 tbExportPath.Text = "fennoNorCopy\"
             Case 2
                 tbExportPath.Text = "fennoNorBatch\"
@@ -16,7 +16,7 @@ Public Class FrmExamGradeExport
         Call LoadPath()
     End Sub
 
-    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConvert.Click
+    Private Sub btnConvert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConvert.Click
         Dim msg As String = ""
         Dim miniDbExamMmdb, mBatchCode As String
         mBatchCode = dbFileName.moccBatchExamCode.Trim
@@ -75,13 +75,13 @@ Public Class FrmExamGradeExport
     End Sub
 
     Private Sub LoadExamData()
-        Dim azz As Object = New wellaLin.clssqlAccess(dbFileName.moccDbExamClient, dbFileName.moccMdbPassWord)
+        Dim sql As Object = New wellaLin.clssqlAccess(dbFileName.moccDbExamClient, dbFileName.moccMdbPassWord)
         Dim sqlComm As String = "Select personName From [tbExamPerson] where identityCode in "
         sqlComm = sqlComm & " (Select identityCode From [tbExamClient] Where ClientCallName='" + Replace(dbFileName.moccClientCallName, "'", "''") + "')"
-        tbPersonName.Text = azz.CommandExecuteScalarString(sqlComm)
+        tbPersonName.Text = sql.CommandExecuteScalarString(sqlComm)
         Me.txCourseName.Text = dbFileName.moccCourseName
         sqlComm = "Select getTotalGradeValue From [tbExamClient] where ClientCallName='" + Replace(dbFileName.moccClientCallName, "'", "''") + "'"
-        tbGradeValue.Text = azz.CommandExecuteScalarlong(sqlComm)
+        tbGradeValue.Text = sql.CommandExecuteScalarlong(sqlComm)
     End Sub
 
     Private Sub LoadPath()

@@ -17,7 +17,6 @@ Public Class FrmExamPersonInput
         Dim myFlag As Boolean
         Dim myBrithDate As String
         Dim sql As clssqlAccess
-        Dim myPeriod As Integer
 
         Dim myPersonName, myForeignName As String
         Dim myIdentityCode As String
@@ -128,7 +127,6 @@ Public Class FrmExamPersonInput
         Dim myhomePhone As String
         myhomePhone = Trim(tbHomePhone.Text)
         myhinderFlag = cbHinderFlag.Checked
-        myPeriod = CType(nExamPeriod.Value, Integer)
 
         sql = New clssqlAccess(moccDbExamClient, moccMdbPassWord)
 
@@ -247,8 +245,8 @@ Public Class FrmExamPersonInput
 
 
     Private Sub showEndIntroduce()
-        Dim form3 As New frmEndIntroduce
-        form3.ShowDialog()
+        Dim frmEnd As New frmEndIntroduce
+        frmEnd.ShowDialog()
     End Sub
 
     Private Sub tbPersonNotes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tbPersonNotes.KeyPress
@@ -389,7 +387,7 @@ Public Class FrmExamPersonInput
     Private Sub LoadPersonData()
         Dim sql As Object
         Dim SqlText As String
-        Dim myDataTable As New DataTable
+        Dim myDataTable As DataTable
         Dim myMaleFlag As Integer
 
 

@@ -27,7 +27,7 @@ Public Class frmExamWelcome
             MsgBox("一定要選考試科目... !!", MsgBoxStyle.Exclamation, "錯誤訊息")
             Return
         End If
-        Dim rData As New myList
+        Dim rData As myList
         rData = CType(cbCourse.Items(cbCourse.SelectedIndex), myList)
 
         dbFileName.moccCourseID = rData.ItemData
@@ -116,8 +116,8 @@ Public Class frmExamWelcome
     ''' </summary>
     Private Function CreateBatchExamCode() As String
         Dim BatchExamCode As String = ""
-        Dim Year As Long = CType(DateAndTime.Year(DateAndTime.Now).ToString, Long)
-        Dim Month As Integer = CType(DateAndTime.Month(DateAndTime.Now).ToString, Integer)
+        Dim Year As Long = DateAndTime.Year(DateAndTime.Now)
+        Dim Month As Integer = DateAndTime.Month(DateAndTime.Now)
         If Month = 1 Then
             Year = Year - 1
         End If

@@ -64,8 +64,6 @@ Public Class frmExplain
         i = 0
         ' Column order matters: Item(0) is summaryID and Item(1) is SummaryName below.
         myDT = myDBS.dbDataTable(strSQL)
-        myDT2 = New DataTable
-        strResult = ""
         While (i < myDT.Rows.Count)
             k = 0
             ' Reset per category so criteria never carry over into the next item.

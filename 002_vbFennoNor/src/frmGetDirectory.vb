@@ -17,7 +17,7 @@ Public Class frmGetDirectory
     ''' </summary>
     Private Const DUMMY As String = "DUMMY"
 
-    Private Sub CH1_DemoForm014_Load(ByVal sender As System.Object, _
+    Private Sub frmGetDirectory_Load(ByVal sender As System.Object, _
                                     ByVal e As System.EventArgs) _
                                     Handles MyBase.Load
         LoadTreeView()
