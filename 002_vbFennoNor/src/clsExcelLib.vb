@@ -1657,15 +1657,15 @@ L0:
     Private Function NamePivotFieldOrientation(ByVal FieldIndex As Integer) As String
         Dim prefix As String = ""
         Select Case FieldIndex
-            Case 0
+            Case XlPivotFieldOrientation.xlHidden
                 prefix = "隱藏"
-            Case 1
+            Case XlPivotFieldOrientation.xlRowField
                 prefix = "列的"
-            Case 2
+            Case XlPivotFieldOrientation.xlColumnField
                 prefix = "欄的"
-            Case 3
+            Case XlPivotFieldOrientation.xlPageField
                 prefix = "分頁的"
-            Case 4
+            Case XlPivotFieldOrientation.xlDataField
                 prefix = "資料的"
         End Select
         Return prefix + "欄位項目"

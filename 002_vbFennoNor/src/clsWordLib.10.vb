@@ -160,14 +160,14 @@ getTableRowsCount_Err:
     ''' <param name="p">表單編號</param>
     Public Function getTableColumnsCount(ByVal p As Integer) As Long
 
-        On Error GoTo getTableRowsCount_Err
+        On Error GoTo getTableColumnsCount_Err
         If p > oDocument.Tables.Count Then Return 0
         If p >= 1 And p <= oDocument.Tables.Count Then
             Return oDocument.Tables(p).Columns.Count
         End If
         Return 0
 
-getTableRowsCount_Err:
+getTableColumnsCount_Err:
     End Function
 
     ''' <summary>
@@ -639,12 +639,12 @@ getTableBordersColorInside_Err:
     Public Function getTableBordersColorSlant(ByVal p As Integer, ByVal upLeftFlag As Boolean) As String
 
         Dim l As Integer
-        On Error GoTo getTableBordersLineSlant_Err
+        On Error GoTo getTableBordersColorSlant_Err
         If p > oDocument.Tables.Count Then Return ""
         l = IIf(upLeftFlag = True, Word.WdBorderType.wdBorderDiagonalDown, Word.WdBorderType.wdBorderDiagonalUp)
         Return NameColor(oDocument.Tables(p).Borders(l).Color)
 
-getTableBordersLineSlant_Err:
+getTableBordersColorSlant_Err:
 
     End Function
 
@@ -752,7 +752,7 @@ getTableCellBordersBottomLineStyleAll_Err:
 
         Dim i As Integer, temp As String = "", lastvalue As String = "", back As String = "", target As String = "", t1 As String = ""
         Dim BorderIndex As Integer
-        On Error GoTo getTableCellBordersBottomLineStyleAll_Err
+        On Error GoTo getTableCellBordersSlantLineStyleAll_Err
         i = 1 : BorderIndex = 0
         While (i <= 2)
             ' Index 7 is the top-left to bottom-right diagonal and 8 is the other one, as in
@@ -775,7 +775,7 @@ getTableCellBordersBottomLineStyleAll_Err:
             i = i + 1
         End While
         Return lastvalue
-getTableCellBordersBottomLineStyleAll_Err:
+getTableCellBordersSlantLineStyleAll_Err:
         Return "無表單"
     End Function
 
@@ -840,14 +840,14 @@ z_GetParagaphsTextColumnsLineBetween_Err:
     Public Function z_GetParagaphsTextColumnsEvenlySpaced(ByVal p As Integer) As Boolean
 
 
-        On Error GoTo z_GetParagaphsTextColumnsLineBetween_Err
+        On Error GoTo z_GetParagaphsTextColumnsEvenlySpaced_Err
         oRange = oDocument.Range(oDocument.Paragraphs(p).Range.Start, _
                  oDocument.Paragraphs(p).Range.End)
 
 
         Return oRange.PageSetup.TextColumns.EvenlySpaced
 
-z_GetParagaphsTextColumnsLineBetween_Err:
+z_GetParagaphsTextColumnsEvenlySpaced_Err:
 
     End Function
     ''' <summary>
@@ -949,12 +949,12 @@ GetSectionTextColumnsEvenlySpaced_Err:
     ''' <param name="iSection">第幾個節，從1起算</param>
     Public Function GetSectionTextColumnsLineBetween(ByVal iSection As Integer) As Boolean
 
-        On Error GoTo GetSectionTextColumnsAndLineBetween_Err
+        On Error GoTo GetSectionTextColumnsLineBetween_Err
         oSection = oDocument.Sections(iSection)
         Return oSection.PageSetup.TextColumns.LineBetween
 
 
-GetSectionTextColumnsAndLineBetween_Err:
+GetSectionTextColumnsLineBetween_Err:
     End Function
 
     ''' <summary>

@@ -1092,17 +1092,17 @@ ErrorHandler:
 
         Select Case spacingRule
             ' Codes outside 0 to 5 return "".
-            Case 0  ' wdLineSpaceSingle
+            Case WdLineSpacing.wdLineSpaceSingle
                 myDesc = "單行間距"
-            Case 1 'wdLineSpace1pt5 1.5
+            Case WdLineSpacing.wdLineSpace1pt5
                 myDesc = "1.5倍行高"
-            Case 2 'wdLineSpace2Pt
+            Case WdLineSpacing.wdLineSpaceDouble
                 myDesc = "2倍行高"
-            Case 3 'wdLineSpaceAtLeast
+            Case WdLineSpacing.wdLineSpaceAtLeast
                 myDesc = "最小行高"
-            Case 4 'wdLineSpaceExactly
+            Case WdLineSpacing.wdLineSpaceExactly
                 myDesc = "固定行高"
-            Case 5 'wdLineSpaceMultiple
+            Case WdLineSpacing.wdLineSpaceMultiple
                 myDesc = "多行"
         End Select
         Return myDesc
@@ -1117,9 +1117,9 @@ ErrorHandler:
         'wdOrientPortrait	直式	
         Select Case OrientationIndex
             ' Codes other than 0 and 1 return 不明.
-            Case 0 'wdOrientPortrait
+            Case WdOrientation.wdOrientPortrait
                 myDesc = "直式"
-            Case 1 'wdOrientLandscape
+            Case WdOrientation.wdOrientLandscape
                 myDesc = "橫式"
         End Select
         Return myDesc
@@ -1473,9 +1473,9 @@ ErrorHandler:
             ' False.
             .Text = ChrW(TextchrW)
             .Forward = True
-            ' A Wrap of 1 is wdFindContinue, so the search runs past the end of the paragraph and
-            ' restarts from the top of the document. A hit may lie outside paragraph p.
-            .Wrap = 1
+            ' wdFindContinue lets the search run past the end of the paragraph and restart from
+            ' the top of the document. A hit may lie outside paragraph p.
+            .Wrap = WdFindWrap.wdFindContinue
             .Format = False
             .MatchCase = False
             .MatchWholeWord = False

@@ -7,7 +7,6 @@ Partial Public Class clsWordLib
         ' callers cannot tell the two cases apart.
         On Error GoTo Err_Trap
         Dim MyRange
-        MyRange = New Object
         '--取得目前選取範圍並移至文件開頭 
         MyRange = oWordApplic.Selection
         ' Moving the selection to the start of the main story makes the forward search cover the

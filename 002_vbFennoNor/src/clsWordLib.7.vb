@@ -9,11 +9,11 @@ Imports CalveTro_VBALib
 Partial Public Class clsWordLib
 
     Public Function zz_GetContentFindAllUnderLineColor(ByVal findText As String, ByVal replaceText As String, ByVal findAllFlag As Boolean) As String
-        Dim color18 As Long
-        Dim lastColor18 As Long
+        Dim underlineColor As Long
+        Dim matchColor As Long
 
-        lastColor18 = 0
-        color18 = 0
+        matchColor = 0
+        underlineColor = 0
 
         ' When this check is True, the document is never searched and the result is empty.
         If GetContentFindTextFlag(findText) = True Then
@@ -43,24 +43,24 @@ Partial Public Class clsWordLib
             If .Find.Found = True Then
                 ' The first match's colour is the reference value. When findAllFlag is False, only
                 ' this match is checked.
-                color18 = .Font.UnderlineColor
+                underlineColor = .Font.UnderlineColor
             End If
             ' Walks every later match to the end of the document. wdFindStop keeps it from
             ' wrapping back to matches it has already seen. Each Execute moves the selection onto
             ' the next match, so .Font always reads that match.
             While .Find.Found = True And findAllFlag = True
-                lastColor18 = .Font.UnderlineColor
+                matchColor = .Font.UnderlineColor
                 ' If any occurrence has a different underline colour, the result drops to
                 ' NameWdColor(0) and stops early. So a uniform colour is only reported when every
                 ' match agrees.
-                If lastColor18 <> color18 Then
-                    color18 = 0
+                If matchColor <> underlineColor Then
+                    underlineColor = 0
                     Exit While
                 End If
                 .Find.Execute()
             End While
         End With
-        Return NameWdColor(color18)
+        Return NameWdColor(underlineColor)
 
 
     End Function
@@ -207,17 +207,14 @@ L0:
     End Function
 
     Public Function zz_GetContentFindFontCharAscW(ByVal pg As Integer, ByVal cIndex As Integer, ByVal TextchrW As Long) As String
-        Dim returnText18 As Object
-        Dim returnText21 As Long
-
-        returnText21 = 0
+        Dim returnText As Object
 
         With oWordApplic.Selection
-            returnText18 = ""
+            returnText = ""
             ' Paragraphs and Characters are 1-based, so cIndex = 1 is the first character of
             ' paragraph pg; pg = 0 reads from the first paragraph.
             oRange = oDocument.Range(Start:=oDocument.Paragraphs(Max(pg, 1)).Range.Characters(cIndex).Start, End:=oDocument.Paragraphs(Max(pg, 1)).Range.Characters(cIndex).End)
-            returnText18 = oRange.Text
+            returnText = oRange.Text
 
             If pg = 0 Then
                 .HomeKey(Unit:=Word.WdUnits.wdStory, Extend:=Word.WdMovementType.wdExtend)
@@ -251,20 +248,18 @@ L0:
             If .Find.Found = True And Len(oRange.Text) = 1 Then
                 ' The result is the character followed by its code. For a range holding "A" and
                 ' TextchrW = 65, the result is "A65".
-                returnText18 += AscW(.Find.Text).ToString()
+                returnText += AscW(.Find.Text).ToString()
             End If
         End With
-        Return returnText18
+        Return returnText
 
     End Function
 
     Public Function zz_GetContentFindFontCharAscWSizeItalicBoldColor(ByVal pg As Integer, ByVal cIndex As Integer, ByVal TextchrW As Long) As String
-        Dim returnText18 As Object
-        Dim returnText21 As Long
+        Dim returnText As Object
 
-        returnText21 = 0
         With oWordApplic.Selection
-            returnText18 = ""
+            returnText = ""
             oRange = oDocument.Range(Start:=oDocument.Paragraphs(Max(pg, 1)).Range.Characters(cIndex).Start, End:=oDocument.Paragraphs(Max(pg, 1)).Range.Characters(cIndex).End)
             If pg = 0 Then
                 .HomeKey(Unit:=Word.WdUnits.wdStory, Extend:=Word.WdMovementType.wdExtend)
@@ -292,19 +287,19 @@ L0:
 
             .Find.Execute()
             If .Find.Found = True And Len(oRange.Text) = 1 Then
-                returnText18 = AscW(.Find.Text).ToString()
+                returnText = AscW(.Find.Text).ToString()
                 ' The code comes first, then size, italic, bold and colour, e.g. "6512pt斜體加粗"
                 ' followed by the colour name.
-                returnText18 += .Font.Size.ToString & "pt"
-                returnText18 += IIf(.Font.Italic = True, "斜體", "")
+                returnText += .Font.Size.ToString & "pt"
+                returnText += IIf(.Font.Italic = True, "斜體", "")
                 ' This method labels bold as "加粗", while the others use "粗字". Expected answers
                 ' have to match the label of the method that produced them.
-                returnText18 += IIf(.Font.Bold = True, "加粗", "")
+                returnText += IIf(.Font.Bold = True, "加粗", "")
 
-                returnText18 += NameColor(.Font.Color)
+                returnText += NameColor(.Font.Color)
             End If
         End With
-        Return returnText18
+        Return returnText
     End Function
 
     Public Function zz_GetContentFindFontShading(ByVal findText As String, ByVal replaceText As String, _

@@ -505,7 +505,7 @@ errTrap:
         Dim myRange As Word.Range = oDocument.GoTo(What:=Word.WdGoToItem.wdGoToPage, Which:=Word.WdGoToDirection.wdGoToFirst, Count:=iPage)
 
         Dim ssHDR, ssFTR As String
-        oRange = CType(myRange, Word.Range)
+        oRange = myRange
         oSection = oRange.Sections.Item(1)
         ' The first-page header or footer is read only when iSection is below that section's index
         ' and the section uses a different first page. Otherwise the primary one is read.
@@ -540,7 +540,7 @@ errTrap:
         Dim myRange As Word.Range = oDocument.GoTo(What:=Word.WdGoToItem.wdGoToPage, Which:=Word.WdGoToDirection.wdGoToFirst, Count:=iPage)
 
         Dim ssHDR, ssFTR As String
-        oRange = CType(myRange, Word.Range)
+        oRange = myRange
         oSection = oRange.Sections.Item(1)
         If iSection < oSection.Index And oSection.PageSetup.DifferentFirstPageHeaderFooter Then
             ' If the range mixes fonts, Word reports no single name for it.
@@ -564,7 +564,7 @@ errTrap:
         Dim myRange As Word.Range = oDocument.GoTo(What:=Word.WdGoToItem.wdGoToPage, Which:=Word.WdGoToDirection.wdGoToFirst, Count:=iPage)
 
         Dim ssHDR, ssFTR As String
-        oRange = CType(myRange, Word.Range)
+        oRange = myRange
         oSection = oRange.Sections.Item(1)
         If HeaderIndex = 0 Then
             If iSection < oSection.Index And oSection.PageSetup.DifferentFirstPageHeaderFooter Then
@@ -594,7 +594,7 @@ errTrap:
         Dim myRange As Word.Range = oDocument.GoTo(What:=Word.WdGoToItem.wdGoToPage, Which:=Word.WdGoToDirection.wdGoToFirst, Count:=iPage)
 
         Dim ssHDR, ssFTR As Single
-        oRange = CType(myRange, Word.Range)
+        oRange = myRange
         oSection = oRange.Sections.Item(1)
 
         If iSection < oSection.Index And oSection.PageSetup.DifferentFirstPageHeaderFooter Then
@@ -665,7 +665,7 @@ errTrap:
         ' GetSelectionFindText
         On Error GoTo errTrap
         ' Selection is held as Object, so the calls below are late bound.
-        Dim myFindObj As New Object
+        Dim myFindObj As Object
         myFindObj = oWordApplic.Selection
         ' Moving to the start of the story makes a forward search cover the whole document,
         ' whatever the previous selection was.

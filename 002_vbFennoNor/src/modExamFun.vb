@@ -2075,19 +2075,19 @@ L2:
     Private Function checkShapesWidthHeight(ByVal myFirst As String, ByVal MySecond As String,
                                             ByVal myFirst2 As String, ByVal MySecond2 As String) As Boolean
         checkShapesWidthHeight = False
-        Dim myect As Single
-        Dim myeca As Single
-        Dim myctc As Single
-        Dim myctca As Single
+        Dim myIntFirst As Single
+        Dim myIntFirst2 As Single
+        Dim myIntSecond As Single
+        Dim myIntSecond2 As Single
         On Error GoTo L1
-        myect = Val(Replace(myFirst, "cm", ""))
-        myeca = Val(Replace(myFirst2, "cm", ""))
-        myctc = Val(Replace(MySecond, "cm", ""))
-        myctca = Val(Replace(MySecond2, "cm", ""))
-        If myect > 0 And myeca > 0 And myctc > 0 And myctca > 0 Then
-            ' Each ratio is taken relative to cw2's value, and the limit is strict. For example, 8
+        myIntFirst = Val(Replace(myFirst, "cm", ""))
+        myIntFirst2 = Val(Replace(myFirst2, "cm", ""))
+        myIntSecond = Val(Replace(MySecond, "cm", ""))
+        myIntSecond2 = Val(Replace(MySecond2, "cm", ""))
+        If myIntFirst > 0 And myIntFirst2 > 0 And myIntSecond > 0 And myIntSecond2 > 0 Then
+            ' Each ratio is taken relative to the second file's value, and the limit is strict. For example, 8
             ' against 8.1 gives 0.012, which passes, while exactly 2% fails.
-            If Math.Abs(1 - myect / myeca) < 0.02 And Math.Abs(1 - myctc / myctca) < 0.02 Then
+            If Math.Abs(1 - myIntFirst / myIntFirst2) < 0.02 And Math.Abs(1 - myIntSecond / myIntSecond2) < 0.02 Then
                 checkShapesWidthHeight = True
             End If
         End If
@@ -2101,17 +2101,17 @@ L1:
     Private Function checkPageWidthAndHeight(ByVal myFirst As String, ByVal MySecond As String,
                                             ByVal myFirst2 As String, ByVal MySecond2 As String) As Boolean
         checkPageWidthAndHeight = False
-        Dim myect As Single
-        Dim myeca As Single
-        Dim myctc As Single
-        Dim myctca As Single
+        Dim myIntFirst As Single
+        Dim myIntFirst2 As Single
+        Dim myIntSecond As Single
+        Dim myIntSecond2 As Single
         On Error GoTo L1
-        myect = Val(Replace(myFirst, "cm", ""))
-        myeca = Val(Replace(myFirst2, "cm", ""))
-        myctc = Val(Replace(MySecond, "cm", ""))
-        myctca = Val(Replace(MySecond2, "cm", ""))
-        If myect > 0 And myeca > 0 And myctc > 0 And myctca > 0 Then
-            If Math.Abs(1 - myect / myeca) < 0.02 And Math.Abs(1 - myctc / myctca) < 0.02 Then
+        myIntFirst = Val(Replace(myFirst, "cm", ""))
+        myIntFirst2 = Val(Replace(myFirst2, "cm", ""))
+        myIntSecond = Val(Replace(MySecond, "cm", ""))
+        myIntSecond2 = Val(Replace(MySecond2, "cm", ""))
+        If myIntFirst > 0 And myIntFirst2 > 0 And myIntSecond > 0 And myIntSecond2 > 0 Then
+            If Math.Abs(1 - myIntFirst / myIntFirst2) < 0.02 And Math.Abs(1 - myIntSecond / myIntSecond2) < 0.02 Then
                 checkPageWidthAndHeight = True
             End If
         End If
@@ -2143,20 +2143,20 @@ L1:
     Private Function checkShapesRelativeLeftTop(ByVal myLeft As String, ByVal myTop As String,
                                             ByVal myLeft2 As String, ByVal myTop2 As String) As Boolean
         checkShapesRelativeLeftTop = False
-        Dim myect As Single
-        Dim myeca As Single
-        Dim myctc As Single
-        Dim myctca As Single
+        Dim myIntLeft As Single
+        Dim myIntLeft2 As Single
+        Dim myIntTop As Single
+        Dim myIntTop2 As Single
         On Error GoTo L1
-        myect = Val(Replace(myLeft, "cm", ""))
-        myeca = Val(Replace(myLeft2, "cm", ""))
-        myctc = Val(Replace(myTop, "cm", ""))
-        myctca = Val(Replace(myTop2, "cm", ""))
+        myIntLeft = Val(Replace(myLeft, "cm", ""))
+        myIntLeft2 = Val(Replace(myLeft2, "cm", ""))
+        myIntTop = Val(Replace(myTop, "cm", ""))
+        myIntTop2 = Val(Replace(myTop2, "cm", ""))
         ' One axis within 3 is enough, because the conditions are joined by Or. There is no
         ' positivity check here, so zero or non-numeric positions (Val gives 0) are accepted as
         ' long as the other side is also near 0. For example, lefts 10 and 12.5 pass whatever the
         ' tops are.
-        If Math.Abs(myctca - myctc) <= 3 Or Math.Abs(myeca - myect) <= 3 Then checkShapesRelativeLeftTop = True
+        If Math.Abs(myIntTop2 - myIntTop) <= 3 Or Math.Abs(myIntLeft2 - myIntLeft) <= 3 Then checkShapesRelativeLeftTop = True
         Exit Function
 L1:
         checkShapesRelativeLeftTop = False
