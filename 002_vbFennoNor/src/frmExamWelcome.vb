@@ -99,13 +99,13 @@ Public Class frmExamWelcome
 
     Private Sub BoxListCourse()
         Dim mySQLstr As String
-        Dim mUtil As clssqlAccess
+        Dim sql As clssqlAccess
 
         mySQLstr = "Select courseName,courseID From [tbOfficeCourse] " _
                    & "where courseID>1 order by courseIndex"
 
-        mUtil = New clssqlAccess(dbFileName.moccDbExamClient, dbFileName.moccMdbPassWord)
-        mUtil.DbComboBox(mySQLstr, cbCourse, False)
+        sql = New clssqlAccess(dbFileName.moccDbExamClient, dbFileName.moccMdbPassWord)
+        sql.DbComboBox(mySQLstr, cbCourse, False)
 
     End Sub
 
